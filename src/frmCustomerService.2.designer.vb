@@ -1,0 +1,53 @@
+Partial Class frmCustomerService
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents mnuSalesOrder As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuOpen_SalesOrder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPrint_SalesOrder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuShopOrder As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuOpen_ShopOrder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrintToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPrintMaterialCard As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPrint_ShopOrder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPrint_Shipping As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tabMaterialAvailability As System.Windows.Forms.TabPage
+    Friend WithEvents SplitContainer4 As System.Windows.Forms.SplitContainer
+    Friend WithEvents lblMaterials As System.Windows.Forms.Label
+    Friend WithEvents dgMaterials As TelvaRaControlLib.TelvaRaFilterGrid
+    Friend WithEvents lblPurchaseOrders As System.Windows.Forms.Label
+    Friend WithEvents dgMatlPOs As TelvaRaControlLib.TelvaRaFilterGrid
+    Friend WithEvents tabPartsAvailability As System.Windows.Forms.TabPage
+    Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents lblParts As System.Windows.Forms.Label
+    Friend WithEvents dgParts As TelvaRaControlLib.TelvaRaFilterGrid
+    Friend WithEvents lblPartsInventory As System.Windows.Forms.Label
+    Friend WithEvents dgPartInventory As TelvaRaControlLib.TelvaRaFilterGrid
+    Friend WithEvents tabShopOrders As System.Windows.Forms.TabPage
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents lblShopOrders As System.Windows.Forms.Label
+    Friend WithEvents dgShopOrders As TelvaRaControlLib.TelvaRaFilterGrid
+    Friend WithEvents SplitContainer5 As System.Windows.Forms.SplitContainer
+    Friend WithEvents dgOperations As TelvaRaControlLib.TelvaRaFilterGrid
+    Friend WithEvents lblOperations As System.Windows.Forms.Label
+    Friend WithEvents dgWork As TelvaRaControlLib.TelvaRaFilterGrid
+    Friend WithEvents lblTimeCards As System.Windows.Forms.Label
+    Friend WithEvents tabSalesOrders As System.Windows.Forms.TabPage
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents dgSalesOrders As TelvaRaControlLib.TelvaRaFilterGrid
+    Friend WithEvents lblReleases As System.Windows.Forms.Label
+    Friend WithEvents dgSalesOrderReleases As TelvaRaControlLib.TelvaRaFilterGrid
+    Friend WithEvents tabItems As System.Windows.Forms.TabControl
+    Friend WithEvents tabOutside As System.Windows.Forms.TabPage
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents dgOutside As TelvaRaControlLib.TelvaRaFilterGrid
+    Friend WithEvents btnPrint As System.Windows.Forms.Button
+    Friend WithEvents btnRefresh As System.Windows.Forms.Button
+    Friend WithEvents tabReceived As System.Windows.Forms.TabPage
+    Friend WithEvents SplitContainer6 As System.Windows.Forms.SplitContainer
+    Friend WithEvents dgReceivedServices As TelvaRaControlLib.TelvaRaFilterGrid
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents dgReceivedGoods As TelvaRaControlLib.TelvaRaFilterGrid
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents TelvaRaLookup1 As TelvaRaControlLib.TelvaRaLookup
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmCustomerService
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents lkpSupplier As RKbaseControlLib.RKbaseLookup
+    Friend WithEvents ctlDate As RKbaseControlLib.ctlDatePeriod
+    Friend WithEvents chbM2M As System.Windows.Forms.CheckBox
+    Friend WithEvents txtSupplier As System.Windows.Forms.TextBox
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Panel5 As Panel
+    Friend WithEvents SplitContainer8 As SplitContainer
+    Friend WithEvents SplitContainer7 As SplitContainer
+    Friend WithEvents lblPartPOs As Label
+    Friend WithEvents dgPartPOs As RKbaseControlLib.RKbaseFilterGrid
+    Friend WithEvents lblMatlInventory As Label
+    Friend WithEvents dgMatlInventory As RKbaseControlLib.RKbaseFilterGrid
+    Friend WithEvents lblNegativeAvailability As LinkLabel
+    Friend WithEvents lblLateMaterialPOs As LinkLabel
+    Friend WithEvents lblExport As LinkLabel
+    Friend WithEvents tabMovement As TabPage
+    Friend WithEvents dgMovement As RKbaseControlLib.RKbaseFilterGrid
+    Friend WithEvents Label11 As Label
+    Friend WithEvents tabCerts As TabPage
+    Friend WithEvents SplitContainer9 As SplitContainer
+    Friend WithEvents Label12 As Label
+    Friend WithEvents dgMaterialCerts As RKbaseControlLib.RKbaseFilterGrid
+    Friend WithEvents Label13 As Label
+    Friend WithEvents dgServiceCerts As RKbaseControlLib.RKbaseFilterGrid
+    Friend WithEvents lblMovementReport As LinkLabel
+    Friend WithEvents lblFindMatlCerts As LinkLabel
+    Friend WithEvents lblFindServiceCerts As LinkLabel
+    Friend WithEvents tabShippingHistory As TabPage
+    Friend WithEvents ToolTip As ToolTip
+    Friend WithEvents lblBacklog As LinkLabel
+    Friend WithEvents dgShippingHistory As RKbaseControlLib.RKbaseGrid
+    Friend WithEvents ctlBacklogPeriod As RKbaseControlLib.ctlDatePeriod
+    Friend WithEvents lblNewOrders As LinkLabel
+    Friend WithEvents cboDateType As ComboBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents cboSalesOrderDisplay As ComboBox
+    Friend WithEvents chbFullLog As CheckBox
+    Friend WithEvents mnuComponents As ContextMenuStrip
+    Friend WithEvents mnuQuantities As ToolStripMenuItem
+    Friend WithEvents mnuFilter As ToolStripMenuItem
+    Friend WithEvents Label10 As Label
+    Friend WithEvents Label9 As Label
+    Friend WithEvents txtContact As TextBox
+    Friend WithEvents txtShipTo As TextBox
+    Friend WithEvents splitAssemblies As SplitContainer
+    Friend WithEvents dgAssemblyComponent As RKbaseControlLib.RKbaseFilterGrid
+    Friend WithEvents Label14 As Label
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Panel2 As Panel
+End Class
