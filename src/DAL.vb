@@ -782,7 +782,7 @@ ORDER BY Date " & GetSortOrder()
         Return GlobalMSSqlHelper.LoadDataTable(sel, False, employeeNo)
     End Function
 
-    Public Shared Sub GetShopOrders(dt As DataTable, id As String, partnersID As Integer, mfgOrderID As Integer, operID As Long, onlyOpened As Boolean, tag As String)
+    Public Shared Sub GetShopOrders(dt As DataTable, Optional id As String = "", Optional partnersID As Integer = 0, Optional mfgOrderID As Integer = 0, Optional operID As Long = 0, Optional onlyOpened As Boolean = False, Optional tag As String = "")
         Dim params As New List(Of Object)
 
         Dim sel As String

@@ -8,14 +8,6 @@ Partial Public Class frmCustomerService
 #Region " Members "
 #End Region
 
-#Region " Properties "
-    Public Property Filter As frmCustomerServiceLookup
-    Public Property Customer As Integer
-    Public Property SalesOrder As Integer
-    Public Property ShopOrder As Integer
-    Public Property Material As String
-#End Region
-
 
     Private Sub dgMaterialCerts_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgMaterialCerts.CellContentClick
         Try

@@ -39,14 +39,14 @@ Partial Public Class frmCustomerService
         dvReceivedServices = New DataView(mReceived, "GoodType='S'", "ReceiptID", DataViewRowState.CurrentRows)
 
         dtMfg = New DataTable
-        Launcher.DAL.GetShopOrders(dtMfg, String.Empty, id, 0, 0, HideClosed)
+        DAL.GetShopOrders(dtMfg, String.Empty, id, 0, 0, HideClosed)
         Dim partsIDs As New List(Of String)
         ' ToTable with distinct=True keeps one row per ComponentID, so each part is looked up only
         ' once even when several releases share it.
         For Each dr As DataRow In dtSOH.DefaultView.ToTable("dtSOR", True, "ComponentID").Rows
             partsIDs.Add(dr("ComponentID"))
         Next
-        Launcher.DAL.FillParts(dtParts, partsIDs)
+        DAL.FillParts(dtParts, partsIDs)
         ' dtMfg was just created, so this block runs every time. With no shop orders, the ID lists
         ' are empty.
         If Not dtMfg Is Nothing Then
@@ -54,10 +54,10 @@ Partial Public Class frmCustomerService
             For Each dr As DataRow In dtMfg.Rows
                 moIDs.Add(dr("MfgOrderID"))
             Next
-            Launcher.DAL.FillOperations(dtOpers, moIDs)
-            Launcher.DAL.FillTimeCards(dtTC, moIDs)
+            DAL.FillOperations(dtOpers, moIDs)
+            DAL.FillTimeCards(dtTC, moIDs)
             ' LoadMaterialDetails reads dtMaterials, so it must run after FillMaterial.
-            Launcher.DAL.FillMaterial(dtMaterials, moIDs)
+            DAL.FillMaterial(dtMaterials, moIDs)
             LoadMaterialDetails()
             dtOutside = DAL.LoadOutside(moIDs)
         End If
@@ -66,7 +66,7 @@ Partial Public Class frmCustomerService
             For Each dr As DataRow In dtParts.Rows
                 partsIDs.Add(dr("ID"))
             Next
-            Launcher.DAL.FillPartInventory(dtPartInventory, partsIDs)
+            DAL.FillPartInventory(dtPartInventory, partsIDs)
             LoadPartDetails()
         End If
         dtShippingHistory = DAL.GetShippingHistoryPartnersID(id)
@@ -108,17 +108,17 @@ Partial Public Class frmCustomerService
         ' Shop orders and parts are gathered one distinct component at a time into the same dtMfg
         ' and dtParts tables.
         For Each dr As DataRow In dtSOH.DefaultView.ToTable("dtSOR", True, "ComponentID").Rows
-            Launcher.DAL.GetShopOrders(dtMfg, dr("ComponentID"), , , , HideClosed)
-            Launcher.DAL.FillParts(dtParts, dr("ComponentID"))
+            DAL.GetShopOrders(dtMfg, dr("ComponentID"), , , , HideClosed)
+            DAL.FillParts(dtParts, dr("ComponentID"))
         Next
         If Not dtMfg Is Nothing Then
             Dim moIDs As New List(Of Integer)
             For Each dr As DataRow In dtMfg.Rows
                 moIDs.Add(dr("MfgOrderID"))
             Next
-            Launcher.DAL.FillOperations(dtOpers, moIDs)
-            Launcher.DAL.FillTimeCards(dtTC, moIDs)
-            Launcher.DAL.FillMaterial(dtMaterials, moIDs)
+            DAL.FillOperations(dtOpers, moIDs)
+            DAL.FillTimeCards(dtTC, moIDs)
+            DAL.FillMaterial(dtMaterials, moIDs)
             LoadMaterialDetails()
             dtOutside = DAL.LoadOutside(moIDs)
         End If
@@ -126,7 +126,7 @@ Partial Public Class frmCustomerService
         For Each dr As DataRow In dtParts.Rows
             partsIDs.Add(dr("ID"))
         Next
-        Launcher.DAL.FillPartInventory(dtPartInventory, partsIDs)
+        DAL.FillPartInventory(dtPartInventory, partsIDs)
         LoadPartDetails()
         dtShippingHistory = DAL.GetShippingHistoryBySalesOrder(id)
         Me.SetDataSource()
@@ -158,16 +158,16 @@ Partial Public Class frmCustomerService
         lblFindMatlCerts.Text = $"Made2Manage ({dtM2MMaterialCerts.Rows.Count})"
 
 
-        Launcher.DAL.GetShopOrders(dtMfg, , , id)
+        DAL.GetShopOrders(dtMfg, , , id)
 
         ' Everything below needs exactly one matching shop order. With none or several, only the
         ' receipts and certificates above remain.
         If dtMfg.Rows.Count <> 1 Then Exit Sub
         dtSOH = DAL.GetSalesOrders_MfgOrder(dtMfg.Rows(0)("MfgOrderID"), ctlBacklogPeriod.DateFrom, ctlBacklogPeriod.DateTo, cboDateType.SelectedValue.ToString)
-        Launcher.DAL.FillParts(dtParts, dtMfg.Rows(0)("EntityID"))
-        Launcher.DAL.FillOperations(dtOpers, dtMfg.Rows(0)("MfgOrderID"))
-        Launcher.DAL.FillTimeCards(dtTC, dtMfg.Rows(0)("MfgOrderID"))
-        Launcher.DAL.FillMaterial(dtMaterials, dtMfg.Rows(0)("MfgOrderID"))
+        DAL.FillParts(dtParts, dtMfg.Rows(0)("EntityID"))
+        DAL.FillOperations(dtOpers, dtMfg.Rows(0)("MfgOrderID"))
+        DAL.FillTimeCards(dtTC, dtMfg.Rows(0)("MfgOrderID"))
+        DAL.FillMaterial(dtMaterials, dtMfg.Rows(0)("MfgOrderID"))
         Me.LoadMaterialDetails()
         ' Movement is loaded for the first material row only, and only when there is at least one.
         If dtMaterials.Rows.Count > 0 Then
@@ -179,7 +179,7 @@ Partial Public Class frmCustomerService
         For Each dr As DataRow In dtParts.Rows
             partsIDs.Add(dr("ID"))
         Next
-        Launcher.DAL.FillPartInventory(dtPartInventory, partsIDs)
+        DAL.FillPartInventory(dtPartInventory, partsIDs)
         Me.LoadPartDetails()
         Me.SetDataSource()
     End Sub
@@ -192,14 +192,14 @@ Partial Public Class frmCustomerService
         ' The operation ID selects the shop order. Operations are filled by that ID directly,
         ' before the single-shop-order check.
         dtMfg = New DataTable
-        Launcher.DAL.GetShopOrders(dtMfg, , , , id, HideClosed)
-        Launcher.DAL.FillOperationsByID(dtOpers, id)
+        DAL.GetShopOrders(dtMfg, , , , id, HideClosed)
+        DAL.FillOperationsByID(dtOpers, id)
 
         If dtMfg.Rows.Count <> 1 Then Exit Sub
         dtSOH = DAL.GetSalesOrders_MfgOrder(dtMfg.Rows(0)("MfgOrderID"), ctlBacklogPeriod.DateFrom, ctlBacklogPeriod.DateTo, cboDateType.SelectedValue.ToString)
-        Launcher.DAL.FillParts(dtParts, dtMfg.Rows(0)("EntityID"))
-        Launcher.DAL.FillTimeCards(dtTC, dtMfg.Rows(0)("MfgOrderID"))
-        Launcher.DAL.FillMaterial(dtMaterials, dtMfg.Rows(0)("MfgOrderID"))
+        DAL.FillParts(dtParts, dtMfg.Rows(0)("EntityID"))
+        DAL.FillTimeCards(dtTC, dtMfg.Rows(0)("MfgOrderID"))
+        DAL.FillMaterial(dtMaterials, dtMfg.Rows(0)("MfgOrderID"))
         Me.LoadMaterialDetails()
 
         dtOutside = DAL.LoadOutside(New List(Of Integer)({dtMfg.Rows(0)("MfgOrderID")}))
@@ -207,7 +207,7 @@ Partial Public Class frmCustomerService
         For Each dr As DataRow In dtParts.Rows
             partsIDs.Add(dr("ID"))
         Next
-        Launcher.DAL.FillPartInventory(dtPartInventory, partsIDs)
+        DAL.FillPartInventory(dtPartInventory, partsIDs)
         Me.LoadPartDetails()
         Me.SetDataSource()
     End Sub

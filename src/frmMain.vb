@@ -436,7 +436,7 @@ Public Class frmMain
             ShowView(RKbaseControlLib.ctlView.Views.purchase_order, id)
             ' The caption list must have one entry per selected column, in the same order.
             frmInventory.BrowsePOs.EmbedForm(View.ViewForm, RKbaseControlLib.ctlView.Views.purchase_order, purchase_orders, "No.,Supplier,Date")
-            If addHistory Then AddHistory(RKbaseControlLib.ctlView.Views.purchase_order, id)
+            If addHistory Then Me.AddHistory(RKbaseControlLib.ctlView.Views.purchase_order, id)
 
             ShowWarehouseBar(False)
             frmInventory.BrowsePOs.SelectItem(id)
@@ -444,7 +444,7 @@ Public Class frmMain
             Dim receipts As String = "select top 400 r.ReceiptID, r.POHeaderID, r.ReceivedOn from Receipt r"
             ShowView(RKbaseControlLib.ctlView.Views.receipt, id)
             frmInventory.BrowseReceipts.EmbedForm(View.ViewForm, RKbaseControlLib.ctlView.Views.receipt, receipts, "NO.,PO No.,Date")
-            If addHistory Then AddHistory(RKbaseControlLib.ctlView.Views.receipt, id)
+            If addHistory Then Me.AddHistory(RKbaseControlLib.ctlView.Views.receipt, id)
 
             ShowWarehouseBar(False)
             frmInventory.BrowseReceipts.SelectItem(id)
@@ -464,7 +464,7 @@ Public Class frmMain
         ShowView(RKbaseControlLib.ctlView.Views.mfg_order, id)
 
         frmManufacturing.Browser.EmbedForm(View.ViewForm, RKbaseControlLib.ctlView.Views.mfg_order, mfgOrders, "Shop Order,Part No.,Qty")
-        If addHistory Then AddHistory(RKbaseControlLib.ctlView.Views.mfg_order, id)
+        If addHistory Then Me.AddHistory(RKbaseControlLib.ctlView.Views.mfg_order, id)
 
         ShowManufacturingBar(False)
         frmManufacturing.Browser.SelectItem(id)
@@ -475,7 +475,7 @@ Public Class frmMain
 
         ShowView(RKbaseControlLib.ctlView.Views.move_ticket, id)
 
-        If addHistory Then AddHistory(RKbaseControlLib.ctlView.Views.move_ticket, id)
+        If addHistory Then Me.AddHistory(RKbaseControlLib.ctlView.Views.move_ticket, id)
     End Sub
     Private Sub ShowOperation(id As Long, Optional addHistory As Boolean = True)
         ShowView(RKbaseControlLib.ctlView.Views.operation, id)
@@ -483,24 +483,24 @@ Public Class frmMain
         frmManufacturing.Browser.EmbedForm(View.ViewForm, RKbaseControlLib.ctlView.Views.operation, "ID,EstWorkUnitsID,DepartmentID", "No.,Machine,Department")
 
         ShowManufacturingBar(False)
-        If addHistory Then AddHistory(RKbaseControlLib.ctlView.Views.operation, id)
+        If addHistory Then Me.AddHistory(RKbaseControlLib.ctlView.Views.operation, id)
         frmManufacturing.Browser.SelectItem(id)
 
     End Sub
     Private Sub ShowLot(id As Integer, Optional addHistory As Boolean = True)
         ShowView(RKbaseControlLib.ctlView.Views.lot, id)
 
-        If addHistory Then AddHistory(RKbaseControlLib.ctlView.Views.lot, id)
+        If addHistory Then Me.AddHistory(RKbaseControlLib.ctlView.Views.lot, id)
     End Sub
     Private Sub ShowTimeCard(id As Integer, Optional addHistory As Boolean = True)
         ShowView(RKbaseControlLib.ctlView.Views.time_card, id)
 
-        If addHistory Then AddHistory(RKbaseControlLib.ctlView.Views.time_card, id)
+        If addHistory Then Me.AddHistory(RKbaseControlLib.ctlView.Views.time_card, id)
     End Sub
     Private Sub ShowMaterial(id As String, Optional addHistory As Boolean = True)
         ShowView(RKbaseControlLib.ctlView.Views.material, id)
 
-        If addHistory Then AddHistory(RKbaseControlLib.ctlView.Views.material, id)
+        If addHistory Then Me.AddHistory(RKbaseControlLib.ctlView.Views.material, id)
     End Sub
     Private Sub ShowPart(id As String)
         Dim module1 As RKbaseCommon.CommonRes.IRKbaseAction = RKbaseCommon.CommonRes.LoadProgram("ComponentDefinition", "BOM")

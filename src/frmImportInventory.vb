@@ -1,0 +1,3 @@
+Public Class frmImportInventory
+    Inherits Form
+End Class
