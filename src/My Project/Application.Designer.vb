@@ -15,8 +15,12 @@ Namespace My
             Me.MainForm = CreateStartScreen()
         End Sub
 
-        Public Shared Function CreateStartScreen() As Global.StartScreen.frmMain
+        Friend Shared Sub ConnectDatabase()
             RKbaseCommon.MSSqlHelper.GlobalMSSqlHelper = New RKbaseCommon.MSSqlHelper(Global.System.Configuration.ConfigurationManager.ConnectionStrings("ERP").ConnectionString)
+        End Sub
+
+        Friend Shared Function CreateStartScreen() As Global.StartScreen.frmMain
+            ConnectDatabase()
             Dim main As New Global.StartScreen.frmMain
             main.Launcher = New Global.Launcher.frmMain With {.UserName = SettingStr("UserName"), .Password = SettingStr("Password")}
             Return main

@@ -34,6 +34,10 @@ Namespace RKbaseCommon
         Public Shared Function Translate(sql As String) As String
             sql = Regex.Replace(sql, "\bIsNull\s*\(", "IFNULL(", RegexOptions.IgnoreCase)
             sql = Regex.Replace(sql, "\bAS\s+varchar\s*\(", "AS CHAR(", RegexOptions.IgnoreCase)
+            ' A comment may touch its dashes in T-SQL; MariaDB needs a space after them.
+            sql = Regex.Replace(sql, "--(?=\S)", "-- ")
+            ' A column name that T-SQL leaves free and MariaDB reserves.
+            sql = Regex.Replace(sql, "(?<![\w\[.`])Precision(?=\s*[,)])", "[Precision]", RegexOptions.IgnoreCase)
             sql = Regex.Replace(sql, "\bOUTER\s+APPLY\s+(exact\.fGetFirstRelease)\s*\(([^)]*)\)\s*(\w+)", "LEFT JOIN $1 $3 ON $3.ComponentID=$2", RegexOptions.IgnoreCase)
             sql = Regex.Replace(sql, "^\s*select\s+\*\s+from\s+(exact\.fGetProducedPArts\s*\()", "CALL $1", RegexOptions.IgnoreCase)
             Dim top As Match = Regex.Match(sql, "\bSELECT\s+TOP\s+(\d+)\s", RegexOptions.IgnoreCase)
