@@ -28,7 +28,7 @@ Public Class ctlSearchResults
 
     Public ReadOnly Property Count As Integer
         Get
-            Return Me.Controls.Count
+            Return results.Controls.Count
         End Get
     End Property
     Sub New()

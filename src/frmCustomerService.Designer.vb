@@ -1029,6 +1029,7 @@ Partial Public Class frmCustomerService
         Me.dg.Name = "dg"
         Me.dg.Size = New System.Drawing.Size(10, 22)
         Me.dg.TabIndex = 9
+        Me.dg.Visible = False
         '
         'Label10
         '

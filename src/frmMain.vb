@@ -276,6 +276,13 @@ Public Class frmMain
             RKbaseCommon.ErrHandler.ShowErr(ex)
         End Try
     End Sub
+    Private Sub ShowSalesOrder_Requested(id As Integer) Handles results.ShowSalesOrder_Requested
+        Try
+            CustCommon.LorrobexCommon.ShowSalesOrder(id)
+        Catch ex As Exception
+            RKbaseCommon.ErrHandler.ShowErr(ex)
+        End Try
+    End Sub
 
     ''' <summary>
     ''' Each bar owns two rows of tableMain: an even row holding its header strip and the odd row
@@ -480,7 +487,7 @@ Public Class frmMain
     Private Sub ShowOperation(id As Long, Optional addHistory As Boolean = True)
         ShowView(RKbaseControlLib.ctlView.Views.operation, id)
 
-        frmManufacturing.Browser.EmbedForm(View.ViewForm, RKbaseControlLib.ctlView.Views.operation, "ID,EstWorkUnitsID,DepartmentID", "No.,Machine,Department")
+        frmManufacturing.Browser.EmbedForm(View.ViewForm, RKbaseControlLib.ctlView.Views.operation, "select ID, EstWorkUnitsID, DepartmentID from OperationDetail", "No.,Machine,Department")
 
         ShowManufacturingBar(False)
         If addHistory Then Me.AddHistory(RKbaseControlLib.ctlView.Views.operation, id)

@@ -29,7 +29,12 @@ Namespace RKbaseCommon
             If dt.Rows.Count = 0 Then Throw New FileNotFoundException("Document " & documentID & " not found.")
             Dim path = IO.Path.Combine(IO.Path.GetTempPath(), documentID & "_" & IO.Path.GetFileName(CommonRes.GetStr(dt.Rows(0)("FileName"))))
             File.WriteAllBytes(path, If(TryCast(dt.Rows(0)("Content"), Byte()), New Byte() {}))
-            Process.Start(path)
+            ShellOpen(path)
+        End Sub
+
+        ''' <summary>Opens a document in the desktop's application for it (Mono cannot shell-open a document that is not executable).</summary>
+        Public Shared Sub ShellOpen(path As String)
+            Process.Start("xdg-open", """" & path & """")
         End Sub
     End Class
 
@@ -119,7 +124,7 @@ Namespace TelvaRaCommon
                 w.WriteEndElement()
                 w.WriteEndElement()
             End Using
-            Process.Start(path)
+            RKbaseCommon.FileTransferHelper.ShellOpen(path)
             Return path
         End Function
 

@@ -110,6 +110,8 @@ Public Module Ui
     ''' <summary>The text of every label and list in a form, for asserting what it shows.</summary>
     Public Function Texts(root As Control) As String
         Dim sb As New Text.StringBuilder(root.Text & vbLf)
+        Dim message = root.GetType().GetField("msgbox_text", Flags)
+        If message IsNot Nothing Then sb.Append(message.GetValue(root) & vbLf)
         For Each c As Control In root.Controls
             sb.Append(Texts(c))
             If TypeOf c Is ListBox Then
@@ -133,8 +135,8 @@ Public Class StartedScreen
     Implements IDisposable
     Public ReadOnly Main As StartScreen.frmMain
 
-    Public Sub New(Optional employeeNo As Integer = 1)
-        Db.Reset(employeeNo)
+    Public Sub New(Optional employeeNo As Integer = 1, Optional keepRows As Boolean = False)
+        If Not keepRows Then Db.Reset(employeeNo)
         Main = StartScreen.My.MyApplication.CreateStartScreen()
         Main.Show()
         Pump(300)
