@@ -153,8 +153,13 @@ Namespace RKbaseControlLib
             frm.FormBorderStyle = FormBorderStyle.None
             frm.Dock = DockStyle.Fill
             ' Under Mono an embedded form that is shrunk to nothing and grown again maps and resizes itself
-            ' without end (stack overflow); it is hidden while it has no size.
+            ' without end (stack overflow); it is hidden while it has no size. A table lays out only visible
+            ' controls, so when the form's row has room again the form is given a size, which shows it.
             AddHandler frm.SizeChanged, Sub() frm.Visible = frm.Width > 0 AndAlso frm.Height > 0
+            AddHandler frm.ParentChanged, Sub()
+                                              Dim table = TryCast(frm.Parent, TableLayoutPanel)
+                                              If table IsNot Nothing Then AddHandler table.CellPaint, Sub(sender, e) If Not frm.Visible AndAlso e.Row = table.GetRow(frm) AndAlso e.CellBounds.Height > 0 Then frm.Height = 1
+                                          End Sub
         End Sub
 
         Public Shared Function CreateReport(name As String, Optional dataSource As DataSet = Nothing, Optional title As String = "", Optional conn As Object = Nothing, Optional destination As Integer = 0, Optional description As String = "", Optional params As CommonRes.RKbaseDictionary = Nothing, Optional nonErpFormatted As Boolean = False) As frmRep
