@@ -35,8 +35,8 @@ Public Class ctlBrowse
     End Property
 
     ''' <summary>
-    ''' Reloads the grid unless ViewType already equals type and data is already bound; this method
-    ''' never changes ViewType itself.
+    ''' Reloads the grid unless ViewType already equals type and data is already bound; a loaded
+    ''' grid takes type as its ViewType.
     ''' </summary>
     Public Sub EmbedForm(ByVal frm As frmView, ByVal type As ctlView.Views, ByVal sql As String, ByVal headers As String)
 
@@ -70,6 +70,7 @@ Public Class ctlBrowse
             col.HeaderText = strArr(intI)
             intI += 1
         Next
+        ViewType = type
 
     End Sub
 

@@ -70,10 +70,7 @@ Public Class frmManufacturing
 
     Private Sub importSalesOrder_Clicked(sender As Object, e As EventArgs) Handles importSalesOrder.Clicked
         Try
-            ' The form does not open anything itself; only a handler of ShowSalesOrder_Requested
-            ' can react, and it always receives 0 from here. With no handler attached the click
-            ' does nothing.
-            RaiseEvent ShowSalesOrder_Requested(0)
+            OpenImportSalesOrder()
         Catch ex As Exception
             ErrHandler.ShowErr(ex, "")
         End Try

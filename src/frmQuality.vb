@@ -52,6 +52,7 @@ Public Class frmQuality
 
     Private Sub frmQuality_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Call PriorityList()
+        Timer1.Start()
     End Sub
 
     Private Sub LoadData()
@@ -285,6 +286,8 @@ Public Class frmQuality
             End If
         Catch ex As Exception
             ErrHandler.ShowErr(ex, "")
+        Finally
+            Me.Cursor = Cursors.Default
         End Try
     End Sub
 
