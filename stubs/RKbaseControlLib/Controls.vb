@@ -152,9 +152,10 @@ Namespace RKbaseControlLib
             frm.TopLevel = False
             frm.FormBorderStyle = FormBorderStyle.None
             frm.Dock = DockStyle.Fill
-            ' Under Mono an embedded form that is shrunk to nothing and grown again maps and resizes itself
-            ' without end (stack overflow); it is hidden while it has no size.
-            AddHandler frm.SizeChanged, Sub() frm.Visible = frm.Width > 0 AndAlso frm.Height > 0
+            ' Under Mono an embedded form gets the window manager of internal windows when it is added to its parent,
+            ' which maps and resizes it without end (stack overflow) once it is shrunk to nothing and grown again; a
+            ' borderless one needs none.
+            AddHandler frm.ParentChanged, Sub() GetType(Form).GetField("window_manager", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.SetValue(frm, Nothing)
         End Sub
 
         Public Shared Function CreateReport(name As String, Optional dataSource As DataSet = Nothing, Optional title As String = "", Optional conn As Object = Nothing, Optional destination As Integer = 0, Optional description As String = "", Optional params As CommonRes.RKbaseDictionary = Nothing, Optional nonErpFormatted As Boolean = False) As frmRep
