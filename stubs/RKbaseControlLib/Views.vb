@@ -9,7 +9,7 @@ Namespace TelvaRaControlLib
 
         Private Shared ReadOnly Tables As New Dictionary(Of String, String())(StringComparer.OrdinalIgnoreCase) From {
             {"SalesOrder", {"SalesOrderHeader", "SalesOrderHeaderID"}}, {"WarehouseRequest", {"WarehouseRequestHeader", "WarehouseRequestHeaderID"}},
-            {"POGoods", {"POHeader", "POHeaderID"}}, {"purchase_order", {"POHeader", "POHeaderID"}}, {"Receipt", {"Receipt", "ReceiptID"}},
+            {"POGoods", {"POHeader", "POHeaderID"}}, {"purchase_order", {"POHeader", "POHeaderID"}}, {"PurchaseOrder", {"POHeader", "POHeaderID"}}, {"Receipt", {"Receipt", "ReceiptID"}},
             {"mfg_order", {"MfgOrder", "MfgOrderID"}}, {"LifeCycleSubView", {"MfgOrder", "MfgOrderID"}}, {"move_ticket", {"FinalInspectionRun", "ID"}},
             {"lot", {"FinalInspectionRun", "ID"}}, {"operation", {"OperationDetail", "ID"}}, {"time_card", {"TimeCard", "ID"}},
             {"material", {"Materials", "MaterialCode"}}, {"product", {"Component", "ID"}}, {"OperationDef", {"OperationDef", "OperationID"}},
