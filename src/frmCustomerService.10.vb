@@ -117,7 +117,7 @@ Partial Public Class frmCustomerService
         End Try
     End Sub
 
-    Private Sub TelvaRaLookup1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TelvaRaLookup1.Validated
+    Private Sub TelvaRaLookup1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles RKbaseLookup1.Validated
         Try
             Call FilterReceived()
         Catch ex As Exception
@@ -208,6 +208,15 @@ Partial Public Class frmCustomerService
                 dtOutside = DAL.LoadOutside_All()
                 SetDataSource()
             End If
+        Catch ex As Exception
+            Call ErrHandler.ShowErr(ex)
+        End Try
+    End Sub
+
+    Private Sub btnRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
+        Try
+            dtOutside = DAL.LoadOutside_All()
+            SetDataSource()
         Catch ex As Exception
             Call ErrHandler.ShowErr(ex)
         End Try

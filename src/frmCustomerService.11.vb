@@ -45,7 +45,7 @@ Partial Public Class frmCustomerService
             If dtMovement Is Nothing Then Exit Sub
 
             Dim ds As New DataSet("Movement")
-            ds.Tables.Add(dtMovement)
+            ds.Tables.Add(dtMovement.Copy())
 
             Dim frm As New frmRep
             frm.NonERPFormatted = True
@@ -268,6 +268,7 @@ Partial Public Class frmCustomerService
     ''' </summary>
     Private Sub cboSalesOrderDisplay_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboSalesOrderDisplay.SelectedIndexChanged, cboDateType.SelectedIndexChanged, chbFullLog.CheckedChanged, ctlBacklogPeriod.DateFromChanged, ctlBacklogPeriod.DateToChanged
         Try
+            If mInitializing Then Exit Sub
             Me.Cursor = Cursors.WaitCursor
             dtSOH = DAL.GetSalesOrders_Customer(Customer, ctlBacklogPeriod.DateFrom, ctlBacklogPeriod.DateTo, cboDateType.SelectedValue, cboSalesOrderDisplay.SelectedValue, chbFullLog.Checked)
             SetDataSource()

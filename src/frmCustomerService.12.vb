@@ -17,6 +17,8 @@ Partial Public Class frmCustomerService
                     ' Joined in the order City, Address, StateID, Zip, each trimmed; only the
                     ' first returned row is used.
                     txtShipTo.Text = dt.Rows(0)("City").ToString().Trim() + ", " + dt.Rows(0)("Address").ToString().Trim() + ", " + dt.Rows(0)("StateID").ToString().Trim() + ", " + dt.Rows(0)("Zip").ToString().Trim()
+                Else
+                    txtShipTo.Text = String.Empty
                 End If
                 ' TOP 1 keeps a single name even if the join returns more than one contact.
                 query = "select TOP 1 PersonName from Contact c join SalesOrderHeader soh on soh.ContactID=c.ContactID where soh.SalesOrderHeaderID=@PARAM0"
@@ -262,6 +264,7 @@ Partial Public Class frmCustomerService
         ByPart = 8
         ByRelease = 9
         ByCustomerPo = 10
+        ByTag = 11
     End Enum
 
 End Class

@@ -98,7 +98,7 @@ Partial Public Class frmCustomerService
 
     Public Property ComponentTag As String
         Get
-            Return mComponent
+            Return mComponentTag
         End Get
         Set(value As String)
             mComponentTag = value
@@ -159,7 +159,7 @@ Partial Public Class frmCustomerService
     ''' <summary>
     ''' Any error during setup is shown to the user and not passed to the caller.
     ''' </summary>
-    Private Sub frmCustomerService_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub frmCustomerService_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Try
             InitControls()
             ' IsClear is set only after every grid and combo has been set up.

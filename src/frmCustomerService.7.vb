@@ -272,7 +272,7 @@ Partial Class frmCustomerService
         ' call. Binding a copy keeps grid sorting and edits out of dtSOH.
         If skipSalesOrders = 0 AndAlso dtSOH IsNot Nothing Then
             dgSalesOrders.Bind(dtSOH.Copy())
-        Else
+        ElseIf skipSalesOrders > 0 Then
             skipSalesOrders -= 1
         End If
 
@@ -342,6 +342,8 @@ Partial Class frmCustomerService
             Case LastQueryEnum.ByTimeCard
             Case LastQueryEnum.ByCustomerPo
                 LoadDataByCustomerPO(CustomerPO)
+            Case LastQueryEnum.ByTag
+                LoadDataByTag(ComponentTag)
         End Select
     End Sub
 
@@ -406,7 +408,7 @@ Partial Class frmCustomerService
 
     Private Sub LoadDataByTag(ByVal tag As String)
         ClearData()
-        LastQuery = LastQueryEnum.ByCustomer
+        LastQuery = LastQueryEnum.ByTag
 
         ' ClearData runs first, so an empty tag leaves the screen cleared.
         If String.IsNullOrEmpty(tag) Then Return
@@ -464,6 +466,7 @@ Partial Class frmCustomerService
 
     Private Sub LoadDataByEmployee(ByVal id As Integer)
         ClearData()
+        LastQuery = LastQueryEnum.ByEmployee
 
         dtSOH = DAL.GetSalesOrders_Employee(id, ctlBacklogPeriod.DateFrom, ctlBacklogPeriod.DateTo, cboDateType.SelectedValue.ToString)
 
@@ -542,7 +545,7 @@ Partial Class frmCustomerService
         LoadMaterialDetails()
         DAL.FillPOs(dtMAtlPOs, Ids)
         dgMaterials.DataSource = dtMaterials
-        dgPartPOs.DataSource = dtMAtlPOs
+        dgMatlPOs.DataSource = dtMAtlPOs
         dgMatlInventory.DataSource = dtMatlInventory
     End Sub
 End Class

@@ -405,14 +405,12 @@ Partial Public Class frmCustomerService
                     ' quantity of each under this parent.
                     Dim sSql As String = "SELECT c.ClassID, cs.Quantity FROM ComponentStructure cs JOIN Component c ON c.ID=cs.ChildID WHERE ParentID=@PARAM0"
                     Dim dtComponents As DataTable = MSSqlHelper.GlobalMSSqlHelper.LoadDataTable(sSql, False, partID)
-                    Dim alClassIDs As New List(Of String)
                     Dim dtAssemblyComponents As New DataTable("AssemblyComponents")
-                    For Each row As DataRow In dtComponents.Rows
-                        alClassIDs.Add(row("ClassID"))
-                    Next
                     ' The part rows come from DAL.FillParts, keyed by ClassID. The quantities are
                     ' merged in afterwards because that table has no quantity of its own.
-                    DAL.FillParts(dtAssemblyComponents, alClassIDs)
+                    For Each row As DataRow In dtComponents.Rows
+                        DAL.FillParts(dtAssemblyComponents, CStr(row("ClassID")))
+                    Next
                     dtAssemblyComponents.Columns.Add("Count", GetType(Integer))
                     ' Each part row takes the Quantity of the first component row with the same
                     ' ClassID. A part with no matching component keeps a null Count.
@@ -474,9 +472,9 @@ Partial Public Class frmCustomerService
         Try
             ' Nothing is printed until the outside table has been loaded.
             If dtOutside Is Nothing Then Exit Sub
-            ' The dataset is built only on the first print. A DataTable can belong to just one
-            ' DataSet, so adding dtOutside again would throw.
-            If dsOutside Is Nothing Then
+            ' The dataset is built again only for a new outside table. A DataTable can belong to
+            ' just one DataSet, so adding dtOutside again would throw.
+            If dtOutside.DataSet Is Nothing Then
                 dsOutside = New DataSet("WhatsOutside")
                 ' The report gets this table under the name "Outside", inside a dataset named
                 ' "WhatsOutside".

@@ -520,8 +520,8 @@ Partial Public Class frmCustomerService
         '
         'splitAssemblies.Panel1
         '
-        Me.splitAssemblies.Panel1.Controls.Add(Me.TableLayoutPanel4)
         Me.splitAssemblies.Panel1.Controls.Add(Me.chbShowAllParts)
+        Me.splitAssemblies.Panel1.Controls.Add(Me.TableLayoutPanel4)
         '
         'splitAssemblies.Panel2
         '
@@ -534,7 +534,7 @@ Partial Public Class frmCustomerService
         '
         Me.chbShowAllParts.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.chbShowAllParts.AutoSize = True
-        Me.chbShowAllParts.Location = New System.Drawing.Point(4296, 0)
+        Me.chbShowAllParts.Location = New System.Drawing.Point(781, 0)
         Me.chbShowAllParts.Name = "chbShowAllParts"
         Me.chbShowAllParts.Size = New System.Drawing.Size(111, 20)
         Me.chbShowAllParts.TabIndex = 2
@@ -1029,6 +1029,7 @@ Partial Public Class frmCustomerService
         Me.dg.Name = "dg"
         Me.dg.Size = New System.Drawing.Size(10, 22)
         Me.dg.TabIndex = 9
+        Me.dg.Visible = False
         '
         'Label10
         '
@@ -1331,8 +1332,8 @@ Partial Public Class frmCustomerService
         'tabOutside
         '
         Me.tabOutside.Controls.Add(Me.Panel4)
-        Me.tabOutside.Controls.Add(Me.btnPrint)
-        Me.tabOutside.Controls.Add(Me.btnRefresh)
+        Me.Panel4.Controls.Add(Me.btnPrint)
+        Me.Panel4.Controls.Add(Me.btnRefresh)
         Me.tabOutside.Location = New System.Drawing.Point(4, 27)
         Me.tabOutside.Name = "tabOutside"
         Me.tabOutside.Size = New System.Drawing.Size(192, 69)
@@ -1410,7 +1411,7 @@ Partial Public Class frmCustomerService
         Me.btnPrint.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnPrint.Image = CType(resources.GetObject("btnPrint.Image"), System.Drawing.Image)
         Me.btnPrint.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnPrint.Location = New System.Drawing.Point(-14607, 4)
+        Me.btnPrint.Location = New System.Drawing.Point(-430, 0)
         Me.btnPrint.Name = "btnPrint"
         Me.btnPrint.Size = New System.Drawing.Size(81, 25)
         Me.btnPrint.TabIndex = 5
@@ -1423,7 +1424,7 @@ Partial Public Class frmCustomerService
         Me.btnRefresh.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnRefresh.Image = CType(resources.GetObject("btnRefresh.Image"), System.Drawing.Image)
         Me.btnRefresh.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnRefresh.Location = New System.Drawing.Point(-14704, 4)
+        Me.btnRefresh.Location = New System.Drawing.Point(-531, 0)
         Me.btnRefresh.Name = "btnRefresh"
         Me.btnRefresh.Size = New System.Drawing.Size(91, 25)
         Me.btnRefresh.TabIndex = 4
@@ -1641,9 +1642,9 @@ Partial Public Class frmCustomerService
         '
         'chbM2M
         '
-        Me.chbM2M.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.chbM2M.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.chbM2M.AutoSize = True
-        Me.chbM2M.Location = New System.Drawing.Point(-696, 6)
+        Me.chbM2M.Location = New System.Drawing.Point(5, 3)
         Me.chbM2M.Margin = New System.Windows.Forms.Padding(3, 12, 3, 3)
         Me.chbM2M.Name = "chbM2M"
         Me.chbM2M.Padding = New System.Windows.Forms.Padding(0, 23, 0, 0)

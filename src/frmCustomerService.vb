@@ -31,7 +31,8 @@ Partial Public Class frmCustomerService
 
     ''' <summary>
     ''' These fields are Private but shared by every part of this partial class. Until assigned, the
-    ''' Boolean fields are False, the Integer fields are 0, and the String fields are Nothing.
+    ''' Boolean fields are False (mHideClosed True, as the lookup's box starts checked), the Integer
+    ''' fields are 0, and the String fields are Nothing.
     ''' </summary>
     Private mInitializing As Boolean
     ''' <summary>
@@ -47,7 +48,7 @@ Partial Public Class frmCustomerService
     Private mComponentTag As String
     Private mEmployee As Integer
     Private mMaterial As String
-    Private mHideClosed As Boolean
+    Private mHideClosed As Boolean = True
     Private mIsClear As Boolean
     Private mFilter As frmCustomerServiceLookup
     ''' <summary>

@@ -288,7 +288,7 @@ Public Class frmCustomerServiceLookup
         If source IsNot lkpMaterial Then
             lkpMaterial.Text = String.Empty
             txtMaterial.Clear()
-            Material = String.Empty
+            mMaterial = String.Empty
         End If
         If source IsNot lkpPartNo Then
             lkpPartNo.Text = String.Empty
@@ -298,17 +298,17 @@ Public Class frmCustomerServiceLookup
         If source IsNot lkpSalesOrder Then
             lkpSalesOrder.Text = String.Empty
             txtSalesOrder.Clear()
-            SalesOrder = 0
+            mSalesOrder = 0
         End If
         If source IsNot lkpShopOrder Then
             lkpShopOrder.Text = String.Empty
             txtShopOrder.Clear()
-            ShopOrder = 0
+            mShopOrder = 0
         End If
         If source IsNot txtOperID Then
             txtOperID.Clear()
             txtTimeCard.Clear()
-            TimeCard = 0
+            mTimeCard = 0
         End If
         If source IsNot lkpPONo Then
             txtPoNo.Clear()

@@ -177,8 +177,8 @@ Public Class frmM2MCerts
             col = New RKbaseTextColumn
             With col
                 .Name = "Qty"
-                .DataPropertyName = "Qty"
-                .HeaderText = "fqtyrecv"
+                .DataPropertyName = "fqtyrecv"
+                .HeaderText = "Qty"
                 .FillWeight = 70
                 .AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
             End With

@@ -38,6 +38,8 @@ Namespace RKbaseCommon
             sql = Regex.Replace(sql, "--(?=\S)", "-- ")
             ' A column name that T-SQL leaves free and MariaDB reserves.
             sql = Regex.Replace(sql, "(?<![\w\[.`])Precision(?=\s*[,)])", "[Precision]", RegexOptions.IgnoreCase)
+            ' T-SQL joins strings with +: (a + 'text' + b).
+            sql = Regex.Replace(sql, "\(\s*([\w.]+)\s*\+\s*('[^']*')\s*\+\s*([\w.]+)\s*\)", "CONCAT($1, $2, $3)")
             sql = Regex.Replace(sql, "\bOUTER\s+APPLY\s+(exact\.fGetFirstRelease)\s*\(([^)]*)\)\s*(\w+)", "LEFT JOIN $1 $3 ON $3.ComponentID=$2", RegexOptions.IgnoreCase)
             sql = Regex.Replace(sql, "^\s*select\s+\*\s+from\s+(exact\.fGetProducedPArts\s*\()", "CALL $1", RegexOptions.IgnoreCase)
             Dim top As Match = Regex.Match(sql, "\bSELECT\s+TOP\s+(\d+)\s", RegexOptions.IgnoreCase)

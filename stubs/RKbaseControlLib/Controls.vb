@@ -66,6 +66,7 @@ Namespace RKbaseControlLib
         Private ReadOnly mFrom As New DateTimePicker With {.ShowCheckBox = True, .Format = DateTimePickerFormat.Short, .Width = 110}
         Private ReadOnly mTo As New DateTimePicker With {.ShowCheckBox = True, .Format = DateTimePickerFormat.Short, .Width = 110}
         Private Shared ReadOnly Codes As String() = {"", "td", "tw", "tm", "ty"}
+        Private mSetting As Boolean
 
         Public Event DateFromChanged(sender As Object, e As EventArgs)
         Public Event DateToChanged(sender As Object, e As EventArgs)
@@ -79,8 +80,8 @@ Namespace RKbaseControlLib
             panel.Controls.AddRange({mPeriod, mFrom, mTo})
             Controls.Add(panel)
             AddHandler mPeriod.SelectionChangeCommitted, Sub() Init(Codes(mPeriod.SelectedIndex))
-            AddHandler mFrom.ValueChanged, Sub() RaiseEvent DateFromChanged(Me, EventArgs.Empty)
-            AddHandler mTo.ValueChanged, Sub() RaiseEvent DateToChanged(Me, EventArgs.Empty)
+            AddHandler mFrom.ValueChanged, Sub() If Not mSetting Then RaiseEvent DateFromChanged(Me, EventArgs.Empty)
+            AddHandler mTo.ValueChanged, Sub() If Not mSetting Then RaiseEvent DateToChanged(Me, EventArgs.Empty)
         End Sub
 
         Public Property PeriodControlWidth As Integer
@@ -118,7 +119,7 @@ Namespace RKbaseControlLib
                 Return If(mFrom.Checked, mFrom.Value.Date, Date.MinValue)
             End Get
             Set(value As Date)
-                SetPicker(mFrom, value)
+                If SetPicker(mFrom, value) Then RaiseEvent DateFromChanged(Me, EventArgs.Empty)
             End Set
         End Property
 
@@ -127,14 +128,19 @@ Namespace RKbaseControlLib
                 Return If(mTo.Checked, mTo.Value.Date, Date.MinValue)
             End Get
             Set(value As Date)
-                SetPicker(mTo, value)
+                If SetPicker(mTo, value) Then RaiseEvent DateToChanged(Me, EventArgs.Empty)
             End Set
         End Property
 
-        Private Shared Sub SetPicker(picker As DateTimePicker, value As Date)
+        ''' <summary>Sets the picker without its own event (Mono raises none for Checked); True when the date changed.</summary>
+        Private Function SetPicker(picker As DateTimePicker, value As Date) As Boolean
+            Dim old = If(picker.Checked, picker.Value.Date, Date.MinValue)
+            mSetting = True
             If value <> Date.MinValue Then picker.Value = value
             picker.Checked = value <> Date.MinValue
-        End Sub
+            mSetting = False
+            Return old <> value
+        End Function
     End Class
 
     Public Class RKbaseUIHelper
@@ -153,8 +159,13 @@ Namespace RKbaseControlLib
             frm.FormBorderStyle = FormBorderStyle.None
             frm.Dock = DockStyle.Fill
             ' Under Mono an embedded form that is shrunk to nothing and grown again maps and resizes itself
-            ' without end (stack overflow); it is hidden while it has no size.
+            ' without end (stack overflow); it is hidden while it has no size, and shown again (a table lays out
+            ' no hidden control) when its row of a table gets a size.
             AddHandler frm.SizeChanged, Sub() frm.Visible = frm.Width > 0 AndAlso frm.Height > 0
+            AddHandler frm.ParentChanged, Sub()
+                                              Dim t = TryCast(frm.Parent, TableLayoutPanel)
+                                              If t IsNot Nothing Then AddHandler t.Layout, Sub() If Not frm.Visible AndAlso t.GetRow(frm) >= 0 AndAlso t.RowStyles(t.GetRow(frm)).Height > 0 Then frm.Height = 1
+                                          End Sub
         End Sub
 
         Public Shared Function CreateReport(name As String, Optional dataSource As DataSet = Nothing, Optional title As String = "", Optional conn As Object = Nothing, Optional destination As Integer = 0, Optional description As String = "", Optional params As CommonRes.RKbaseDictionary = Nothing, Optional nonErpFormatted As Boolean = False) As frmRep

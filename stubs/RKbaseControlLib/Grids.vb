@@ -37,7 +37,7 @@ Namespace TelvaRaControlLib
             End Set
         End Property
 
-        ''' <summary>A DataView row filter; it stays in force when another table is bound.</summary>
+        ''' <summary>A DataView row filter; it stays in force when another table is bound. Nothing leaves a bound view's own filter.</summary>
         Public Property Filter As String
             Get
                 Return mFilter
@@ -54,7 +54,7 @@ Namespace TelvaRaControlLib
 
         Private Sub ApplyFilter()
             Dim view = If(TryCast(DataSource, DataView), TryCast(DataSource, DataTable)?.DefaultView)
-            If view IsNot Nothing Then view.RowFilter = If(mFilter, "")
+            If view IsNot Nothing AndAlso mFilter IsNot Nothing Then view.RowFilter = mFilter
         End Sub
 
         Protected Overrides Sub OnDataSourceChanged(e As EventArgs)
