@@ -795,7 +795,7 @@ ORDER BY Date " & GetSortOrder()
                 openedIdWhere = String.Empty
             End If
 
-            sel = String.Format("select mfg.* from MfgOrder mfg join vCompWithRevision c on c.ID=mfg.EntityID where {1} c.ClassID=@PARAM0 or c.ID=@PARAM0 ORDER BY CreatedDate " & GetSortOrder(), params.Count, openedIdWhere)
+            sel = String.Format("select mfg.* from MfgOrder mfg join vCompWithRevision c on c.ID=mfg.EntityID where {1} (c.ClassID=@PARAM0 or c.ID=@PARAM0) ORDER BY CreatedDate " & GetSortOrder(), params.Count, openedIdWhere)
             params.Add(id)
         End If
 

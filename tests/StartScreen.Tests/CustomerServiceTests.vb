@@ -185,6 +185,8 @@ INSERT INTO m2m.rcitem VALUES ('R00001','PN-1','A',2);"
             b.Lk.chbHideClosed.Checked = True
             Pump()
             Assert.Equal("7", Vals(b.Cs.dgShopOrders, "MfgOrderID"))
+            b.Enter(b.Lk.lkpSalesOrder, "31")
+            Assert.Equal("7", Vals(b.Cs.dgShopOrders, "MfgOrderID"))
         End Using
     End Sub
 
