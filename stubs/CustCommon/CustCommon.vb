@@ -56,7 +56,7 @@ Namespace CustCommon
             Show("SalesOrder", id, state)
         End Sub
 
-        Public Shared Sub ShowPOOrder(externalID As String, salesOrderReleaseID As Object)
+        Public Shared Sub ShowPOOrder(externalID As Object, salesOrderReleaseID As Object)
             Show("SalesOrderRelease", salesOrderReleaseID)
         End Sub
 

@@ -30,10 +30,27 @@ Namespace TelvaRaControlLib
         End Sub
 
         ''' <summary>Shows the record's fields and values; Nothing, "" and 0 show an empty view.</summary>
-        Public Sub LoadRecordByKey(key As Object)
+        Private Shared Function FieldTable() As DataTable
             Dim record As New DataTable
             record.Columns.Add("Field")
             record.Columns.Add("Value")
+            Return record
+        End Function
+
+        ''' <summary>A view that its caller opens with item properties and no record shows those properties.</summary>
+        Protected Overrides Sub OnLoad(e As EventArgs)
+            If Grid.DataSource Is Nothing Then
+                Dim record = FieldTable()
+                For Each key In ItemProperties.Keys
+                    record.Rows.Add(key, CommonRes.GetStr(ItemProperties(key)))
+                Next
+                Grid.DataSource = record
+            End If
+            MyBase.OnLoad(e)
+        End Sub
+
+        Public Sub LoadRecordByKey(key As Object)
+            Dim record = FieldTable()
             Dim map As String() = Nothing
             If Tables.TryGetValue(ViewName, map) AndAlso key IsNot Nothing AndAlso key.ToString() <> "" AndAlso key.ToString() <> "0" Then
                 Dim dt = MSSqlHelper.GlobalMSSqlHelper.LoadDataTable(String.Format("SELECT * FROM {0} WHERE {1}=@PARAM0", map(0), map(1)), False, key)
@@ -50,9 +67,7 @@ Namespace TelvaRaControlLib
         ''' <summary>Opens a new, unsaved record of the view with the preset fields filled from values.</summary>
         Public Shared Function OpenViewAsNew(view As String, moduleName As String, presetFields As String, values As CommonRes.RKbaseDictionary, Optional state As FormWindowState = FormWindowState.Normal) As frmView
             Dim f As New frmView(view, moduleName) With {.WindowState = state}
-            Dim record As New DataTable
-            record.Columns.Add("Field")
-            record.Columns.Add("Value")
+            Dim record = FieldTable()
             For Each field In presetFields.Split(","c).Where(Function(x) x <> "")
                 record.Rows.Add(field, CommonRes.GetStr(values(field)))
             Next
