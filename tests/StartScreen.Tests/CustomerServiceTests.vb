@@ -324,11 +324,11 @@ INSERT INTO m2m.rcitem VALUES ('R00001','PN-1','A',2);"
         Using b As New Bar()
             b.Enter(b.Lk.lkpCustomer, "3")
             Sel(b.Cs.dgSalesOrders, "SalesOrderHeaderID", 31)
-            Dim f = OnOpen(Of frmComponentQtys)(Sub(q)
-                                                    q.txtTIQ.Text = "2"
-                                                    q.txtEOQ.Text = "20"
-                                                    q.btnOK.PerformClick()
-                                                End Sub, Sub() b.Cs.mnuQuantities.PerformClick())
+            Dim f = InDialog(Of frmComponentQtys)(Sub() b.Cs.mnuQuantities.PerformClick(), Sub(q)
+                                                                                             q.txtTIQ.Text = "2"
+                                                                                             q.txtEOQ.Text = "20"
+                                                                                             q.btnOK.PerformClick()
+                                                                                         End Sub)
             Assert.Equal("PN-1", f.ClassID)
             Dim r = CType(b.Cs.dgSalesOrders.SelectedRows(0).DataBoundItem, DataRowView)
             Assert.Equal({2.0, 20.0}, {CDbl(r("TIQ")), CDbl(r("EOQ"))})
@@ -604,9 +604,9 @@ INSERT INTO m2m.rcitem VALUES ('R00001','PN-1','A',2);"
     Public Sub Certificates_Made2ManageDialogs()
         Using b As New Bar()
             b.Enter(b.Lk.lkpShopOrder, "7")
-            Dim matl = OnOpen(Of frmM2MCerts)(Sub(f) f.Close(), Sub() Click(b.Cs.lblFindMatlCerts))
+            Dim matl = InDialog(Of frmM2MCerts)(Sub() Click(b.Cs.lblFindMatlCerts))
             Assert.Equal("STL-1|50.0000|5.0000|B1|CERT-00001", String.Join("|", {"Material", "ReceivedQty", "IssuedQty", "Bin", "Certificate"}.Select(Function(c) Vals(matl.dgCerts, c))))
-            Dim svc = OnOpen(Of frmM2MCerts)(Sub(f) f.Close(), Sub() Click(b.Cs.lblFindServiceCerts))
+            Dim svc = InDialog(Of frmM2MCerts)(Sub() Click(b.Cs.lblFindServiceCerts))
             Assert.True(svc.Service)
             Assert.Equal("000051|Platers Ltd|PN-1|2.0000|R00001", String.Join("|", {"fpono", "fcompany", "fpartno", "fqtyrecv", "Certificate"}.Select(Function(c) Vals(svc.dgCerts, c))))
             Assert.Equal("2.0000", svc.dgCerts.Rows(0).Cells("Qty").FormattedValue)
@@ -678,46 +678,26 @@ INSERT INTO m2m.rcitem VALUES ('R00001','PN-1','A',2);"
         Return IO.File.ReadAllText(file)
     End Function
 
-    ''' <summary>Runs the action and, when a form of type T opens, hands it to handle; gives that form.</summary>
-    Friend Shared Function OnOpen(Of T As Form)(handle As Action(Of T), action As Action) As T
-        Dim found As T = Nothing
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault()
-                                   If f IsNot Nothing AndAlso found Is Nothing AndAlso f.Visible Then
-                                       found = f
-                                       Pump(100)
-                                       handle(f)
-                                   End If
-                               End Sub
-        timer.Start()
-        Try
-            action()
-            Pump(100)
-        Finally
-            timer.Dispose()
-        End Try
-        Return found
-    End Function
 End Class
 
 ''' <summary>The start screen on the Customer Service bar, opened after the test's rows are in (the panel reads tags on load).</summary>
 Friend Class Bar
-    Implements IDisposable
-    Public ReadOnly Main As frmMain
+    Inherits StartedScreen
     Public ReadOnly Lk As frmCustomerServiceLookup
     Public ReadOnly Cs As frmCustomerService
 
     Public Sub New(Optional seed As String = CustomerServiceTests.Seed)
-        Db.Reset()
-        Exec(seed)
-        Main = StartScreen.My.MyApplication.CreateStartScreen()
-        Main.Show()
-        Pump(300)
+        MyBase.New(keepRows:=Seeded(seed))
         NoBox(Sub() Main.btnCustomerService.PerformClick())
         Lk = Member(Main, "frmCustomerServiceLookup")
         Cs = Member(Main, "frmCustomerService")
     End Sub
+
+    Private Shared Function Seeded(seed As String) As Boolean
+        Db.Reset()
+        Exec(seed)
+        Return True
+    End Function
 
     ''' <summary>Types into a box of the panel and leaves it; a lookup that works opens no error box.</summary>
     Public Sub Enter(box As Control, text As String)
@@ -727,13 +707,5 @@ Friend Class Bar
     Public Shared Sub NoBox(action As Action)
         Dim f = Ui.Opened(action)
         Assert.True(f.Count = 0, String.Join(";", f.Select(Function(x) If(TryCast(Member(x, "msgbox_text"), String), x.Text))))
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Main.Dispose()
-        For Each f In Application.OpenForms.Cast(Of Form).ToList()
-            f.Dispose()
-        Next
-        Pump(50)
     End Sub
 End Class

@@ -177,7 +177,7 @@ Public Class SidePanelTests
                         reports.Add(Ui.Texts(Windows(Sub() b.PerformClick()).OfType(Of RKbaseControlLib.frmRep).Single()))
                     Next
                 End Sub)
-            Assert.True(opened)
+            Assert.NotNull(opened)
             Assert.Equal("Parts Count: 1 P1", shown)
             Dim first = New Date(today.Year, today.Month, 1)
             For Each name In {"SalesByPartList", "SalesByPartList_PArtners", "SalesByPartList_Date"}
@@ -222,31 +222,6 @@ Public Class SidePanelTests
                 String.Concat(rows.Select(Function(r) "<row>" & String.Concat(r.Select(Function(v) "<c t=""inlineStr""><is><t>" & v & "</t></is></c>")) & "</row>")) & "</sheetData></worksheet>")
         End Using
     End Sub
-
-    ''' <summary>Runs work on the first new form of type T while it is open (a modal dialog too), then closes it; False if none opened.</summary>
-    Private Shared Function InDialog(Of T As Form)(open As Action, work As Action(Of T)) As Boolean
-        Dim before = Application.OpenForms.Cast(Of Form).ToList()
-        Dim found As T = Nothing
-        Dim failure As Exception = Nothing
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   found = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) Not before.Contains(f))
-                                   If found Is Nothing Then Return
-                                   timer.Stop()
-                                   Try
-                                       work(found)
-                                   Catch ex As Exception
-                                       failure = ex
-                                   End Try
-                                   found.Close()
-                               End Sub
-        timer.Start()
-        open()
-        Ui.Pump(100)
-        timer.Dispose()
-        If failure IsNot Nothing Then Throw failure
-        Return found IsNot Nothing
-    End Function
 
     ''' <summary>The record the main view shows, e.g. "lot (key 502) True" when the record was found.</summary>
     Private Shared Function Shown(main As frmMain) As String

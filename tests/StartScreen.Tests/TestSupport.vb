@@ -107,6 +107,35 @@ Public Module Ui
         Return found
     End Function
 
+    ''' <summary>Runs work on the first new form of type T while it is open (a modal dialog too), then closes it; gives that form, or Nothing.</summary>
+    Public Function InDialog(Of T As Form)(open As Action, Optional work As Action(Of T) = Nothing) As T
+        Dim before = Application.OpenForms.Cast(Of Form).ToList()
+        Dim found As T = Nothing
+        Dim failure As Exception = Nothing
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   found = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) Not before.Contains(f) AndAlso f.Visible)
+                                   If found Is Nothing Then Return
+                                   timer.Stop()
+                                   Pump(100)
+                                   Try
+                                       If work IsNot Nothing Then work(found)
+                                   Catch ex As Exception
+                                       failure = ex
+                                   End Try
+                                   If Not found.IsDisposed Then found.Close()
+                               End Sub
+        timer.Start()
+        Try
+            open()
+            Pump(100)
+        Finally
+            timer.Dispose()
+        End Try
+        If failure IsNot Nothing Then Throw failure
+        Return found
+    End Function
+
     ''' <summary>The text of every label and list in a form, for asserting what it shows.</summary>
     Public Function Texts(root As Control) As String
         Dim sb As New Text.StringBuilder(root.Text & vbLf)
