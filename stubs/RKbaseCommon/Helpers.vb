@@ -95,7 +95,6 @@ Namespace TelvaRaCommon
     Public Class SpreadsheetML
         Public Enum OrientationEnum
             Portrait
-            Landscape
         End Enum
 
         ''' <summary>Writes the grid's visible columns and rows as a SpreadsheetML 2003 workbook and opens it.</summary>

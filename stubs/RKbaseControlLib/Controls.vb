@@ -58,14 +58,12 @@ Namespace RKbaseControlLib
 
         Public Enum DisplayModeEnum
             Both
-            FromOnly
-            ToOnly
         End Enum
 
         Private ReadOnly mPeriod As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 110}
         Private ReadOnly mFrom As New DateTimePicker With {.ShowCheckBox = True, .Format = DateTimePickerFormat.Short, .Width = 110}
         Private ReadOnly mTo As New DateTimePicker With {.ShowCheckBox = True, .Format = DateTimePickerFormat.Short, .Width = 110}
-        Private Shared ReadOnly Codes As String() = {"", "td", "tw", "tm", "ty"}
+        Private Shared ReadOnly Codes As String() = {"", "tw", "tm"}
         Private mSetting As Boolean
 
         Public Event DateFromChanged(sender As Object, e As EventArgs)
@@ -76,7 +74,7 @@ Namespace RKbaseControlLib
 
         Public Sub New()
             Dim panel As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .WrapContents = False}
-            mPeriod.Items.AddRange({"All", "Today", "This Week", "This Month", "This Year"})
+            mPeriod.Items.AddRange({"All", "This Week", "This Month"})
             panel.Controls.AddRange({mPeriod, mFrom, mTo})
             Controls.Add(panel)
             AddHandler mPeriod.SelectionChangeCommitted, Sub() Init(Codes(mPeriod.SelectedIndex))
@@ -93,20 +91,16 @@ Namespace RKbaseControlLib
             End Set
         End Property
 
-        ''' <summary>Sets the period of the code: td today, tw this week (from Monday), tm this month, ty this year, "" open on both ends.</summary>
+        ''' <summary>Sets the period of the code: tw this week (from Monday), tm this month, "" open on both ends.</summary>
         Public Sub Init(periodCode As String)
             Dim today = Date.Today
             Dim first As Date = Date.MinValue
             Dim last As Date = Date.MinValue
             Select Case periodCode
-                Case "td"
-                    first = today : last = today
                 Case "tw"
                     first = today.AddDays(-((today.DayOfWeek + 6) Mod 7)) : last = first.AddDays(6)
                 Case "tm"
                     first = New Date(today.Year, today.Month, 1) : last = first.AddMonths(1).AddDays(-1)
-                Case "ty"
-                    first = New Date(today.Year, 1, 1) : last = New Date(today.Year, 12, 31)
             End Select
             mPeriod.SelectedIndex = Math.Max(0, Array.IndexOf(Codes, periodCode))
             DateFrom = first
@@ -149,7 +143,6 @@ Namespace RKbaseControlLib
         End Enum
 
         Public Enum TitlePosition
-            Left
             Top
         End Enum
 

@@ -10,9 +10,7 @@ Namespace TelvaRaControlLib
     End Enum
 
     Public Enum Placement
-        Left
         Right
-        Top
     End Enum
 
     Public Class TelvaRaLookup
@@ -151,12 +149,9 @@ Namespace RKbaseControlLib
 
     Public Enum DynTitlePlacement
         Left
-        Right
-        Top
     End Enum
 
     Public Enum HotLinkTypeEnum
-        None
         DropDown
     End Enum
 
