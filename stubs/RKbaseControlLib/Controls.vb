@@ -153,8 +153,12 @@ Namespace RKbaseControlLib
             frm.Dock = DockStyle.Fill
             ' Under Mono an embedded form gets the window manager of internal windows when it is added to its parent,
             ' which maps and resizes it without end (stack overflow) once it is shrunk to nothing and grown again; a
-            ' borderless one needs none.
-            AddHandler frm.ParentChanged, Sub() GetType(Form).GetField("window_manager", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.SetValue(frm, Nothing)
+            ' borderless one needs none. Mono also recreates the form's child windows then, and a docked list box takes its
+            ' own default height again until the form is laid out anew.
+            AddHandler frm.ParentChanged, Sub()
+                                              GetType(Form).GetField("window_manager", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.SetValue(frm, Nothing)
+                                              frm.PerformLayout()
+                                          End Sub
         End Sub
 
         Public Shared Function CreateReport(name As String, Optional dataSource As DataSet = Nothing, Optional title As String = "", Optional conn As Object = Nothing, Optional destination As Integer = 0, Optional description As String = "", Optional params As CommonRes.RKbaseDictionary = Nothing, Optional nonErpFormatted As Boolean = False) As frmRep

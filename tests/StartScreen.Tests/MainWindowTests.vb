@@ -54,6 +54,12 @@ Public Class MainWindowTests
             Dim dashboard = s.Main.splitData.Panel2.Controls.OfType(Of ProgramForm).Single()
             Assert.Contains("Program: ShippingDashboard", Texts(dashboard))
             Assert.Equal({"Sales Orders", "Bills of Lading", "Shipping Dashboard", "Sales Order Backlog"}, s.Main.MainMenuStrip.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray())
+            ' Chosen again, the same dashboard fills the pane anew.
+            Click(s.Main.btnManufacturing)
+            Click(s.Main.btnSales)
+            Assert.Same(dashboard, s.Main.splitData.Panel2.Controls.OfType(Of ProgramForm).Single())
+            Assert.Equal(s.Main.splitData.Panel2.ClientRectangle, dashboard.Bounds)
+            Assert.InRange(dashboard.Lines.Height, dashboard.ClientSize.Height - dashboard.Lines.ItemHeight, dashboard.ClientSize.Height)
         End Using
     End Sub
 
