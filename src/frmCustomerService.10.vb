@@ -174,7 +174,7 @@ Partial Public Class frmCustomerService
                     ' The Name column opens the operation definition by OperationID, not by the
                     ' displayed name.
                     LorrobexCommon.ShowOperationDef(dgReceivedServices.rows(e.RowIndex).DataBoundItem("OperationID"))
-                Case "PackingNotes_DocumentID"
+                Case "PackingNotesNo"
                     ' Only positive document IDs open a file. Zero or negative values leave the
                     ' click doing nothing.
                     Dim nDocID = CommonRes.GetInt(dgReceivedServices.rows(e.RowIndex).DataBoundItem("PackingNotes_DocumentID"))

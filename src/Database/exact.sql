@@ -225,7 +225,7 @@ CREATE OR REPLACE VIEW vBlankets AS SELECT c.ClassID, c.Revision, soh.SalesOrder
   LEFT JOIN Component c ON c.ID = sod.ComponentID LEFT JOIN vShipments s ON s.SalesOrderReleaseID = sor.SalesOrderReleaseID WHERE soh.IsBlanket = 1;
 CREATE OR REPLACE VIEW vReceivedGoods AS SELECT r.ReceiptID, r.POHeaderID, r.Date, r.ReceivedOn, e.EmployeeName, sup.PartnerName AS SupplierName, r.PackingNotesNo, rr.Qty, pod.UnitCode,
     rr.OperationDetailID, od.OperationID, lm.Certificate_DucumentID AS Certificate_DocumentID, rr.EntityID, pod.EntityType, c.Tag AS EntityTag, c.ClassID, c.Revision, m2l.MfgOrderID,
-    cu.PartnerName, cu.PartnersID AS PartnerID, fGetMfgOrderSO(m2l.MfgOrderID) AS SalesOrderHeaderID, IF(IFNULL(rr.OperationDetailID, 0) > 0, 'S', 'M') AS GoodType
+    cu.PartnerName, cu.PartnersID AS PartnerID, fGetMfgOrderSO(m2l.MfgOrderID) AS SalesOrderHeaderID, IF(IFNULL(rr.OperationDetailID, 0) > 0, 'S', 'M') AS GoodType, r.PackingNotes_DocumentID
   FROM Receipt r JOIN ReceiptToRelease rr ON rr.ReceiptID = r.ReceiptID LEFT JOIN PODetail pod ON pod.PODetailID = rr.PODetailID LEFT JOIN Partners sup ON sup.PartnersID = r.SupplierID
   LEFT JOIN EmployeeMaster e ON e.EmployeeNo = r.ApprovedBy LEFT JOIN OperationDetail od ON od.ID = rr.OperationDetailID LEFT JOIN MfgOrder2MfgLot m2l ON m2l.MfgLotID = IFNULL(rr.MfgLotID, od.MfgLotID)
   LEFT JOIN Component c ON c.ID = rr.EntityID LEFT JOIN LotMaster lm ON lm.LotMasterID = rr.LotMasterID LEFT JOIN Partners cu ON cu.PartnersID = fGetMfgOrderCustomer(m2l.MfgOrderID);

@@ -1,9 +1,10 @@
 ' Stand-ins for the framework's grids and grid columns: a DataGridView that binds a DataTable and filters it with
-' a DataView row filter kept across rebinding; the framework's designer-only settings are plain properties.
+' a DataView row filter of the bound table; the framework's designer-only settings are plain properties.
 Namespace TelvaRaControlLib
     Public Class TelvaRaFilterGrid
         Inherits DataGridView
         Private mFilter As String
+        Private mFilteredTable As DataTable
 
         Public Property _Name As String
         Public Property AllowPasteRows As Boolean
@@ -37,7 +38,7 @@ Namespace TelvaRaControlLib
             End Set
         End Property
 
-        ''' <summary>A DataView row filter; it stays in force when another table is bound. Nothing leaves a bound view's own filter.</summary>
+        ''' <summary>A DataView row filter of the bound table; binding another table drops it. Nothing leaves a bound view's own filter.</summary>
         Public Property Filter As String
             Get
                 Return mFilter
@@ -58,6 +59,9 @@ Namespace TelvaRaControlLib
         End Sub
 
         Protected Overrides Sub OnDataSourceChanged(e As EventArgs)
+            Dim table = If(TryCast(DataSource, DataView)?.Table, TryCast(DataSource, DataTable))
+            If table IsNot mFilteredTable Then mFilter = Nothing
+            mFilteredTable = table
             ApplyFilter()
             MyBase.OnDataSourceChanged(e)
         End Sub

@@ -437,12 +437,16 @@ INSERT INTO m2m.rcitem VALUES ('R00001','PN-1','A',2);"
             Assert.False(b.Cs.splitAssemblies.Panel2Collapsed)
             Assert.Equal("C1", Vals(b.Cs.dgAssemblyComponent, "ID"))
             Assert.Equal("2", Vals(b.Cs.dgAssemblyComponent, "Count"))
+            ' A component's own lot and open PO show, though the assembly's filter was in force.
+            Exec("INSERT INTO LotMaster(LotMasterID,LotNo,WarehouseMasterID,EntityType,EntityID) VALUES (3,'L-300',1,'Comp','C1');
+                  INSERT INTO WarehouseOperations(LotMasterID,OperationCode,Qty,SignQty,Date) VALUES (3,'Manufac',7,7,NOW());
+                  UPDATE PODetail SET Status='OPEN' WHERE PODetailID=521")
             Sel(b.Cs.dgAssemblyComponent, "ID", "C1")
             Invoke(b.Cs.dgAssemblyComponent, "OnCellClick", New DataGridViewCellEventArgs(0, 0))
-            Assert.Equal("", Vals(b.Cs.dgPartInventory, "LotNo"))
+            Assert.Equal("L-300|52", Vals(b.Cs.dgPartInventory, "LotNo") & "|" & Vals(b.Cs.dgPartPOs, "POHeaderID"))
             Sel(b.Cs.dgParts, "ID", "C1")
             Assert.True(b.Cs.splitAssemblies.Panel2Collapsed)
-            Assert.Equal("", Vals(b.Cs.dgPartPOs, "POHeaderID"))
+            Assert.Equal("52", Vals(b.Cs.dgPartPOs, "POHeaderID"))
         End Using
     End Sub
 
@@ -564,6 +568,10 @@ INSERT INTO m2m.rcitem VALUES ('R00001','PN-1','A',2);"
             Assert.Equal("operation (key 702)", Link(g, "OperationDetailID"))
             Assert.Equal("SalesOrder (key 31)", Link(g, "SalesOrderHeaderID"))
             Assert.Equal("mfg_order (key 7)", Link(g, "MfgOrderID"))
+            Dim packingNotes = IO.Path.Combine(IO.Path.GetTempPath(), "901_pack.txt")
+            IO.File.Delete(packingNotes)
+            Link(g, "PackingNotesNo")
+            Assert.Equal("packing", IO.File.ReadAllText(packingNotes))
         End Using
     End Sub
 
