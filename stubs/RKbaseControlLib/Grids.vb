@@ -38,7 +38,7 @@ Namespace TelvaRaControlLib
             End Set
         End Property
 
-        ''' <summary>A DataView row filter of the bound table; binding another table drops it. Nothing leaves a bound view's own filter.</summary>
+        ''' <summary>A DataView row filter of the bound table; Bind keeps it for the new table, assigning DataSource another table drops it. Nothing leaves a bound view's own filter.</summary>
         Public Property Filter As String
             Get
                 Return mFilter
@@ -50,6 +50,7 @@ Namespace TelvaRaControlLib
         End Property
 
         Public Sub Bind(dt As DataTable)
+            mFilteredTable = dt
             DataSource = If(dt Is Nothing, Nothing, New DataView(dt))
         End Sub
 

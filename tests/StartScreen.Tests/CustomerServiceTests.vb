@@ -501,6 +501,26 @@ INSERT INTO m2m.rcitem VALUES ('R00001','PN-1','A',2);"
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Lookup_WithTheTabShown_DetailGridsFollowTheSelectedMaterialAndOperation()
+        Using b As New Bar()
+            Exec("INSERT INTO LotMaster(LotMasterID,LotNo,WarehouseMasterID,EntityType,EntityID) VALUES (3,'A-300',1,'Matl','AL-2');
+                  INSERT INTO WarehouseOperations(LotMasterID,OperationCode,Qty,SignQty,Date) VALUES (3,'WHRecv',7,7,NOW());
+                  INSERT INTO TimeCard(ID,OperationDetailID,EmployeeID,IsSetup,EndTime,GoodQty,OTKQty) VALUES (3,702,1,0,NOW(),1,0)")
+            b.Cs.tabItems.SelectedTab = b.Cs.tabShopOrders
+            Pump()
+            b.Enter(b.Lk.lkpCustomer, "3")
+            Dim operation = CType(b.Cs.dgOperations.SelectedRows(0).DataBoundItem, DataRowView)("ID").ToString()
+            Assert.Equal({operation}, Vals(b.Cs.dgWork, "OperationDetailID").Split(","c).Distinct())
+            b.Cs.tabItems.SelectedTab = b.Cs.tabMaterialAvailability
+            Pump()
+            Click(b.Lk.btnRefresh)
+            Dim material = CType(b.Cs.dgMaterials.SelectedRows(0).DataBoundItem, DataRowView)("MaterialCode").ToString()
+            Assert.Equal({material}, Vals(b.Cs.dgMatlInventory, "EntityID").Split(","c).Distinct())
+            Assert.Equal({material}, Vals(b.Cs.dgMatlPOs, "EntityID").Split(","c).Distinct())
+        End Using
+    End Sub
+
     ' ---- Outside, Received, Movement, Certificates ----
 
     <Fact>
