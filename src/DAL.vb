@@ -621,6 +621,7 @@ where ISNULL(poh.WarehouseRequestHeaderID, 0) > 0  and poh.Status='OPEN'"
             rtb.Rtf = r("Description").ToString
             r("Description") = rtb.Text
         Next
+        rtb.Dispose()
 
         Return res
     End Function
@@ -649,6 +650,7 @@ and poh.Status='OPEN' and m2l.MfgOrderID " + InClauseList(mfgOrderIDs) +
                 r("Description") = rtb.Text
             End If
         Next
+        rtb.Dispose()
 
         Return res
     End Function
@@ -801,7 +803,7 @@ ORDER BY Date " & GetSortOrder()
 
         If partnersID > 0 Then
             If Not String.IsNullOrEmpty(sel) Then
-                sel = vbCrLf & "UNION" & sel & vbCrLf
+                sel = vbCrLf & "UNION " & sel & vbCrLf
             End If
 
             If onlyOpened Then
@@ -809,32 +811,35 @@ ORDER BY Date " & GetSortOrder()
             Else
                 openedIdWhere = String.Empty
             End If
-            sel = String.Format("select mo.* from MfgOrder mo where {1} (IsNull(PartnersID,0)=@PARAM{0} OR IsNull(exact.fGetMfgOrderCustomer(mo.MfgOrderID),0)=@PARAM{0})", params.Count, openedIdWhere)
+            sel = String.Format("select mo.* from MfgOrder mo where {1} (IsNull(PartnersID,0)=@PARAM{0} OR IsNull(exact.fGetMfgOrderCustomer(mo.MfgOrderID),0)=@PARAM{0})", params.Count, openedIdWhere) & sel
             params.Add(partnersID)
         End If
 
         If mfgOrderID > 0 Then
             If Not String.IsNullOrEmpty(sel) Then
-                sel = vbCrLf & "UNION" & sel & vbCrLf
+                sel = vbCrLf & "UNION " & sel & vbCrLf
             End If
 
-            sel = String.Format("select mo.* from MfgOrder mo where MfgOrderID=@PARAM{0}", params.Count)
+            sel = String.Format("select mo.* from MfgOrder mo where MfgOrderID=@PARAM{0}", params.Count) & sel
             params.Add(mfgOrderID)
         End If
 
         If operID > 0 Then
             If Not String.IsNullOrEmpty(sel) Then
-                sel = vbCrLf & "UNION" & sel & vbCrLf
+                sel = vbCrLf & "UNION " & sel & vbCrLf
             End If
 
-            sel = String.Format("select mo.* from OperationDetail od join MfgOrder2MfgLot o2l on o2l.MfgLotID=od.MfgLotID join MfgOrder mo on mo.MfgOrderID=o2l.MfgOrderID where od.ID=@PARAM{0}", params.Count)
+            sel = String.Format("select mo.* from OperationDetail od join MfgOrder2MfgLot o2l on o2l.MfgLotID=od.MfgLotID join MfgOrder mo on mo.MfgOrderID=o2l.MfgOrderID where od.ID=@PARAM{0}", params.Count) & sel
             params.Add(operID)
         End If
 
         If Not String.IsNullOrEmpty(tag) Then
+            If Not String.IsNullOrEmpty(sel) Then
+                sel = vbCrLf & "UNION " & sel & vbCrLf
+            End If
             openedIdWhere = "isnull(c.Tag, '')=@PARAM" & params.Count
             params.Add(tag)
-            sel = String.Format("select mo.* from MfgOrder mo join vCompWithRevision c on c.ID=mo.EntityID where {0}", openedIdWhere)
+            sel = String.Format("select mo.* from MfgOrder mo join vCompWithRevision c on c.ID=mo.EntityID where {0}", openedIdWhere) & sel
         End If
 
         GlobalMSSqlHelper.FillDataTable(dt, sel, False, params.ToArray)
@@ -843,15 +848,15 @@ ORDER BY Date " & GetSortOrder()
     Private Shared Function GetSortOrder(Optional revert As Boolean = False) As String
         If SettingStr("CustomerServiceScreenRecentOnTop") Then
             If revert Then
-                Return " desc"
-            Else
                 Return " asc"
+            Else
+                Return " desc"
             End If
         Else
             If revert Then
-                Return " asc"
-            Else
                 Return " desc"
+            Else
+                Return " asc"
             End If
         End If
     End Function
@@ -942,7 +947,7 @@ ORDER BY Date " & GetSortOrder()
 
     Public Shared Sub FillPartInventory(ByRef dt As DataTable, id As String)
         Dim sel As String = "SELECT  l.*,o1.MaxDate,exact.fGetLotQty(l.LotMasterID) as Qty, w.WarehouseName, exact.fUndeterminedQty(c.ClassID) as UndeterminedQty " &
-            "from Component c left join Component c2 on c2.[ClassID]=c.[ClassID] join LotMaster l on l.EntityID=c.[ID] join ( select LotMasterID,Max(Date) as MaxDate from WarehouseOperations group by LotMasterID ) o1 on o1.LotMasterID=l.LotMasterID " &
+            "from Component c join LotMaster l on l.EntityID=c.[ID] join ( select LotMasterID,Max(Date) as MaxDate from WarehouseOperations group by LotMasterID ) o1 on o1.LotMasterID=l.LotMasterID " &
             "JOIN WarehouseMaster w on w.WarehouseMasterID=l.WarehouseMasterID  WHERE  c.ClassID=@PARAM0 and l.Closed=0"
         If dt Is Nothing Then
             dt = New DataTable
@@ -952,7 +957,7 @@ ORDER BY Date " & GetSortOrder()
 
     Public Shared Sub FillPartInventory(ByRef dt As DataTable, ids As List(Of String))
         Dim sel As String = "SELECT l.*,o1.MaxDate,exact.fGetLotQty(l.LotMasterID) as Qty, w.WarehouseName, exact.fUndeterminedQty(c.ClassID) as UndeterminedQty " +
-            "from vCompWithRevision c left join Component c2 on c2.[ClassID]=c.[ClassID] join LotMaster l on l.EntityID=c.[ID] join ( select LotMasterID,Max(Date) as MaxDate from WarehouseOperations group by LotMasterID ) o1 on o1.LotMasterID=l.LotMasterID " +
+            "from vCompWithRevision c join LotMaster l on l.EntityID=c.[ID] join ( select LotMasterID,Max(Date) as MaxDate from WarehouseOperations group by LotMasterID ) o1 on o1.LotMasterID=l.LotMasterID " +
             "JOIN WarehouseMaster w on w.WarehouseMasterID=l.WarehouseMasterID  WHERE  l.Closed=0 and c.ClassID " + InClauseList(ids)
         If dt Is Nothing Then
             dt = New DataTable
@@ -1201,6 +1206,7 @@ ORDER BY ReceiptID" & GetSortOrder()
             rtb.Rtf = r("Description").ToString
             r("Description") = rtb.Text
         Next
+        rtb.Dispose()
 
         Return tbl
     End Function

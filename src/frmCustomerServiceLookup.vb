@@ -42,9 +42,9 @@ Public Class frmCustomerServiceLookup
                 If value > 0 Then
                     ClearAll(lkpCustomer)
                     txtCustomerName.Text = CustCommon.CommonDAL.GetPartnerName(value)
-                    ' Narrows the sales order lookup to this customer. For example, lookup text
-                    ' "42" gives the filter "PartnersID=42".
-                    lkpSalesOrder.Filter = String.Format("PartnersID={0}", lkpCustomer.Text)
+                    ' Narrows the sales order lookup to this customer. For example, customer 42
+                    ' gives the filter "PartnersID=42".
+                    lkpSalesOrder.Filter = String.Format("PartnersID={0}", value)
                     mCustomer = value
                 Else
                     mCustomer = 0
@@ -140,6 +140,8 @@ Public Class frmCustomerServiceLookup
                     ' through ShopOrderChange, which ShopOrder raises only for a positive, changed
                     ' ID.
                     ShopOrder = CommonRes.GetInt(tbl.Rows(0).Item("MfgOrderID"))
+                    ' The shop order's ClearAll has reset the operation; it is the filter kept.
+                    mOperation = value
                     lkpShopOrder.Text = CommonRes.GetInt(tbl.Rows(0).Item("MfgOrderID"))
                 Else
                     txtOperName.Clear()
@@ -200,6 +202,8 @@ Public Class frmCustomerServiceLookup
                         If String.IsNullOrEmpty(txtPartNo.Text) Then
                             txtPartNo.Text = value
                         End If
+                    Else
+                        txtPartNo.Clear()
                     End If
                     mComponentID = value
 
@@ -222,12 +226,14 @@ Public Class frmCustomerServiceLookup
                 ClearAll(lkpMaterial)
                 mMaterial = value
                 Dim tbl As DataTable = CustCommon.CommonDAL.GetMaterialData(mMaterial)
-                ' An empty code still runs the lookup. When nothing is found, the text boxes are
-                ' not updated and MaterialChange is not raised.
+                ' An empty code still runs the lookup. When nothing is found, the description is
+                ' cleared and MaterialChange is not raised.
                 If Not tbl.Rows.Count = 0 Then
                     lkpMaterial.Text = mMaterial
                     txtMaterial.Text = tbl.Rows(0).Item("Description")
                     RaiseEvent MaterialChange(mMaterial)
+                Else
+                    txtMaterial.Clear()
                 End If
             End If
         End Set
@@ -309,6 +315,7 @@ Public Class frmCustomerServiceLookup
             txtOperID.Clear()
             txtTimeCard.Clear()
             mTimeCard = 0
+            mOperation = 0
         End If
         If source IsNot lkpPONo Then
             txtPoNo.Clear()
@@ -347,6 +354,7 @@ Public Class frmCustomerServiceLookup
     Public Sub GoBack()
         If mFilterHistory.Count > 0 Then
             Dim fltr As Filter = mFilterHistory.Pop()
+            Dim depth As Integer = mFilterHistory.Count
             ComponentID = fltr.ComponentID
             Customer = fltr.Customer
             Employee = fltr.Employee
@@ -356,8 +364,12 @@ Public Class frmCustomerServiceLookup
             SalesOrder = fltr.SalesOrder
             ShopOrder = fltr.ShopOrder
             TimeCard = fltr.TimeCard
-            ' Worked out after the restores, because the setters used above push snapshots of
-            ' their own through ClearAll.
+            CustomerPO = fltr.CustomerPO
+            ' The setters used above push snapshots of their own through ClearAll; they are
+            ' dropped, so the next GoBack steps further back.
+            While mFilterHistory.Count > depth
+                mFilterHistory.Pop()
+            End While
             btnBack.Enabled = (mFilterHistory.Count > 0)
         End If
     End Sub
@@ -586,6 +598,7 @@ Public Class frmCustomerServiceLookup
             ' ComponentTag reads that column.
             TelvaRaControlLib.TelvaRaUIHelper.BindComboBox(cboTag, TelvaRaUIHelper.AddEmptyRow(GetTags(), "Value", "Value", Nothing, Nothing), "Value", "Value", Nothing)
         Catch ex As Exception
+            ErrHandler.ShowErr(ex, "")
         End Try
     End Sub
 

@@ -191,6 +191,47 @@ INSERT INTO m2m.rcitem VALUES ('R00001','PN-1','A',2);"
     End Sub
 
     <Fact>
+    Public Sub UnknownPartOrMaterial_ClearsTheFoundDescription()
+        Using b As New Bar()
+            b.Enter(b.Lk.lkpPartNo, "PN-1")
+            Dim boxes = Ui.Opened(Sub() Ui.Enter(b.Lk.lkpPartNo, "NOPE"))
+            Assert.Equal("", b.Lk.txtPartNo.Text)
+            Assert.Contains("Part No. not found.", Texts(boxes.Single()))
+            b.Enter(b.Lk.lkpMaterial, "STL-1")
+            b.Enter(b.Lk.lkpMaterial, "NOPE")
+            Assert.Equal("", b.Lk.txtMaterial.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Operation_EnteredAgainAfterAnotherLookup_LoadsItsShopOrder()
+        Using b As New Bar()
+            b.Enter(b.Lk.txtOperID, "702")
+            b.Enter(b.Lk.lkpMaterial, "STL-1")
+            Assert.Equal("", b.Lk.lkpShopOrder.Text)
+            b.Enter(b.Lk.txtOperID, "702")
+            Assert.Equal("7", b.Lk.lkpShopOrder.Text)
+            Assert.Equal(frmCustomerService.LastQueryEnum.ByShopOrder, b.Cs.LastQuery)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Back_StepsThroughEarlierCustomersAndRestoresAPO()
+        Using b As New Bar()
+            For Each customer In {"3", "4", "5"}
+                b.Enter(b.Lk.lkpCustomer, customer)
+            Next
+            Bar.NoBox(Sub() Click(b.Lk.btnBack))
+            Bar.NoBox(Sub() Click(b.Lk.btnBack))
+            Assert.Equal("Acme|PartnersID=3", b.Lk.txtCustomerName.Text & "|" & b.Lk.lkpSalesOrder.Filter)
+            b.Enter(b.Lk.lkpPONo, "PO-777")
+            b.Enter(b.Lk.lkpPONo, "BL-1")
+            Bar.NoBox(Sub() Click(b.Lk.btnBack))
+            Assert.Equal("PO-777|31 - Acme", b.Lk.CustomerPO & "|" & b.Lk.txtPoNo.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ClearAll_EmptiesThePanelAndEveryGrid()
         Using b As New Bar()
             b.Enter(b.Lk.lkpCustomer, "3")
@@ -398,7 +439,7 @@ INSERT INTO m2m.rcitem VALUES ('R00001','PN-1','A',2);"
             Assert.Equal("operation (key 701)", Link(b.Cs.dgOperations, "ID"))
             Assert.Equal("OperationDef (key 1)", Link(b.Cs.dgOperations, "Name"))
             Assert.Equal("Machine (key 1)", Link(b.Cs.dgOperations, "EstWorkUnitsID"))
-            Assert.Equal("lot (key 1)", Link(b.Cs.dgWork, "ID"))
+            Assert.Equal("lot (key 2)", Link(b.Cs.dgWork, "ID"))
             Invoke(b.Cs.dgShopOrders, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 5, 30, 0))
             Pump()
             Assert.Equal("7", b.Lk.lkpShopOrder.Text)

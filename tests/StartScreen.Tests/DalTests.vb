@@ -68,6 +68,28 @@ Public Class DalTests
     End Sub
 
     <Fact>
+    Public Sub GetShopOrders_OfAPartAndACustomer_GivesTheOrdersOfBoth()
+        ShopOrderWithOperations()
+        Exec("INSERT INTO Component(ID, ClassID, Revision) VALUES('P1', 'PN-1', 'A'), ('P2', 'PN-2', 'A')")
+        Exec("INSERT INTO MfgOrder(MfgOrderID, EntityID, OrderQty, OrderStatus, PartnersID) VALUES(9, 'P2', 1, 'InProc', 3)")
+        Dim dt As New DataTable
+        DAL.GetShopOrders(dt, "PN-1", 3)
+        Assert.Equal({7, 9}, dt.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("MfgOrderID"))).OrderBy(Function(x) x).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub FillPartInventory_OfAClassWithSeveralRevisions_ListsEachLotOnce()
+        Exec("INSERT INTO Component(ID, ClassID, Revision) VALUES('P1', 'PN-1', 'A'), ('P1B', 'PN-1', 'B')")
+        Exec("INSERT INTO WarehouseMaster VALUES (1, 'Main', 0)")
+        Exec("INSERT INTO LotMaster(LotMasterID, LotNo, WarehouseMasterID, Closed, EntityType, EntityID) VALUES(1, 'L-100', 1, 0, 'Comp', 'P1')")
+        Exec("INSERT INTO WarehouseOperations(LotMasterID, OperationCode, Qty, SignQty, Date) VALUES(1, 'Manufac', 6, 6, NOW())")
+        Dim one As DataTable = Nothing, many As DataTable = Nothing
+        DAL.FillPartInventory(one, "PN-1")
+        DAL.FillPartInventory(many, New List(Of String)({"PN-1"}))
+        Assert.Equal({1, 1}, {one.Rows.Count, many.Rows.Count})
+    End Sub
+
+    <Fact>
     Public Sub GetMfgOrderDescription_NamesThePartAndTheCustomer()
         ShopOrderWithOperations()
         Exec("INSERT INTO Partners(PartnersID, PartnerName, Role) VALUES(3, 'Acme', 'C')")
