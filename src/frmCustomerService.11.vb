@@ -54,7 +54,7 @@ Partial Public Class frmCustomerService
             frm.DataSource = ds
             frm.Execute()
         Catch ex As Exception
-
+            ErrHandler.ShowErr(ex, "")
         End Try
 
     End Sub

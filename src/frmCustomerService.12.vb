@@ -33,7 +33,7 @@ Partial Public Class frmCustomerService
 
             End If
         Catch ex As Exception
-
+            ErrHandler.ShowErr(ex, "")
         End Try
 
     End Sub
@@ -135,7 +135,7 @@ Partial Public Class frmCustomerService
 
             SpreadsheetML.ShowInExcel(dg, String.Empty, "Blankets", String.Empty, SpreadsheetML.OrientationEnum.Portrait)
         Catch ex As Exception
-
+            ErrHandler.ShowErr(ex, "")
         End Try
 
     End Sub
@@ -152,7 +152,7 @@ Partial Public Class frmCustomerService
                 .Execute()
             End With
         Catch ex As Exception
-
+            ErrHandler.ShowErr(ex, "")
         End Try
     End Sub
 
@@ -231,7 +231,7 @@ Partial Public Class frmCustomerService
             SetDataSource()
 
         Catch ex As Exception
-
+            ErrHandler.ShowErr(ex, "")
         End Try
     End Sub
 

@@ -86,10 +86,10 @@ Partial Public Class frmCustomerService
 
     Public Property Component As String
         Get
-            Return mComponentTag
+            Return mComponent
         End Get
         Set(value As String)
-            mComponentTag = value
+            mComponent = value
             If Not String.IsNullOrEmpty(value) Then
                 LoadDataByPart(value)
             End If

@@ -382,7 +382,7 @@ Partial Public Class frmCustomerService
         ' The header is the only label for the five figures shown in the single SaleHistory cell.
         ' It must stay in step with the order in which that value lists the periods.
         col = New TelvaRaTextColumn
-        col.Name = "LastSale"
+        col.Name = "SaleHistory"
         col.DataPropertyName = "SaleHistory"
         col.HeaderText = "Sales(3m, 6m, 1y, 2y, 5y)"
         col.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill

@@ -15,7 +15,7 @@ Partial Public Class frmCustomerService
         dtMAtlPOs.Clear()
 
         dgMaterials.DataSource = dtMaterials
-        dgPartPOs.DataSource = dtMAtlPOs
+        dgMatlPOs.DataSource = dtMAtlPOs
         dgMatlInventory.DataSource = dtMatlInventory
     End Sub
 
@@ -161,8 +161,11 @@ Partial Public Class frmCustomerService
         DAL.GetShopOrders(dtMfg, , , id)
 
         ' Everything below needs exactly one matching shop order. With none or several, only the
-        ' receipts and certificates above remain.
-        If dtMfg.Rows.Count <> 1 Then Exit Sub
+        ' receipts and certificates above are shown.
+        If dtMfg.Rows.Count <> 1 Then
+            Me.SetDataSource()
+            Exit Sub
+        End If
         dtSOH = DAL.GetSalesOrders_MfgOrder(dtMfg.Rows(0)("MfgOrderID"), ctlBacklogPeriod.DateFrom, ctlBacklogPeriod.DateTo, cboDateType.SelectedValue.ToString)
         DAL.FillParts(dtParts, dtMfg.Rows(0)("EntityID"))
         DAL.FillOperations(dtOpers, dtMfg.Rows(0)("MfgOrderID"))

@@ -442,6 +442,7 @@ Partial Public Class frmCustomerService
     Private Sub dgMaterials_SelectionChanged(sender As Object, e As EventArgs) Handles dgMaterials.SelectionChanged
         Try
             dgMatlInventory.Filter = String.Empty
+            dgMatlPOs.Filter = String.Empty
             If dgMaterials.SelectedRows.Count > 0 Then
                 Dim materialCode As String = dgMaterials.SelectedRows(0).DataBoundItem("MaterialCode")
                 ' The inventory and purchase order grids are both filtered to the selected

@@ -226,7 +226,7 @@ Public Class frmM2MCerts
 
             End Select
         Catch ex As Exception
-
+            RKbaseCommon.ErrHandler.ShowErr(ex)
         End Try
     End Sub
 End Class

@@ -106,6 +106,15 @@ INSERT INTO m2m.rcitem VALUES ('R00001','PN-1','A',2);"
     End Sub
 
     <Fact>
+    Public Sub ShopOrder_WithoutItsOrderRow_StillShowsReceiptsAndCertificates()
+        Using b As New Bar()
+            Exec("DELETE FROM MfgOrder WHERE MfgOrderID=7")
+            b.Enter(b.Lk.lkpShopOrder, "7")
+            Assert.Equal("92|92", Vals(b.Cs.dgServiceCerts, "ReceiptID") & "|" & Vals(b.Cs.dgReceivedServices, "ReceiptID"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Operation_ResolvesToItsShopOrder()
         Using b As New Bar()
             b.Enter(b.Lk.txtOperID, "702")
