@@ -19,8 +19,10 @@ Public Class WaitPanel
         MyBase.OnPaint(e)
         ' Measure with the same string and bold font that DrawString uses, or the text will not
         ' stay centred.
-        Dim textSize As SizeF = e.Graphics.MeasureString("Loading. Please Wait...", New Font(Font, FontStyle.Bold))
-        e.Graphics.DrawString("Loading. Please Wait...", New Font(Font, FontStyle.Bold), Brushes.Black, New Point((Width - textSize.Width) / 2, (Height - textSize.Height) / 2))
+        Using boldFont As New Font(Font, FontStyle.Bold)
+            Dim textSize As SizeF = e.Graphics.MeasureString("Loading. Please Wait...", boldFont)
+            e.Graphics.DrawString("Loading. Please Wait...", boldFont, Brushes.Black, New Point((Width - textSize.Width) / 2, (Height - textSize.Height) / 2))
+        End Using
     End Sub
 
     Private Sub WaitPanel_Resize(sender As Object, e As EventArgs) Handles Me.Resize

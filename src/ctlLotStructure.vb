@@ -43,7 +43,7 @@ Public Class ctlLotStructure
         Dim dt As DataTable
 
         ' Each operation gets its move tickets first, then its lots, as children. Tags are like
-        ' "O:7", "M:40;", sub-lot "L:5;T:12;" and operation lot "L:5".
+        ' "O:7", "M:40;", sub-lot "L:5;T:12;" and operation lot "L:5;".
         For Each row As DataRow In dtOperations.Rows
             nodeOperation = New TreeNode()
             ' Image indexes follow ImageList1: 0 for operation, 1 for move ticket, 2 for lot.
@@ -61,7 +61,7 @@ Public Class ctlLotStructure
                 nodeLot.ImageIndex = 2
                 nodeLot.SelectedImageIndex = 2
                 nodeLot.Text = String.Format("Lot No. {0}", lotRow("ID"))
-                nodeLot.Tag = String.Format("L:{0}", lotRow("ID"))
+                nodeLot.Tag = String.Format("L:{0};", lotRow("ID"))
                 nodeOperation.Nodes.Add(nodeLot)
             Next
 
@@ -124,8 +124,8 @@ Public Class ctlLotStructure
         ' Within one operation a lot match wins over a move ticket. The first operation in tree
         ' order that matches is selected.
         For Each node As TreeNode In tvLots.Nodes
-            ' The trailing semicolon stops "L:5" from also matching "L:51;T:3;". Only sub-lot tags
-            ' like "L:5;T:12;" match, not lot nodes tagged "L:5" directly under an operation.
+            ' The trailing semicolon stops "L:5" from also matching "L:51;T:3;". Sub-lot tags like
+            ' "L:5;T:12;" and lot nodes tagged "L:5;" directly under an operation both match.
             foundNode = FindLot(node, String.Format("L:{0};", fir))
 
             If foundNode Is Nothing Then
@@ -174,7 +174,7 @@ Public Class ctlLotStructure
                 End If
             End If
         Catch ex As Exception
-
+            TelvaRaCommon.ErrHandler.ShowErr(ex, "")
         End Try
 
 
@@ -186,7 +186,7 @@ Public Class ctlLotStructure
                 If Int32.TryParse(txtTimeCard.Text, searchTimeCard) Then LoadLot(0, 0, 0, searchTimeCard)
             End If
         Catch ex As Exception
-
+            TelvaRaCommon.ErrHandler.ShowErr(ex, "")
         End Try
 
     End Sub

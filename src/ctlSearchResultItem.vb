@@ -28,7 +28,7 @@ Public Class ctlSearchResultItem
 		lblName.Text = item.Name
 		Me.Item = item
 		' Matching is case-sensitive and unknown types leave the picture empty. The image list
-		' needs at least four images.
+		' needs at least six images.
 		Select Case item.Type
 			Case "Part"
 				Me.image.Image = images.Images(0)
@@ -43,10 +43,10 @@ Public Class ctlSearchResultItem
 				Me.image.Image = images.Images(3)
 
 			Case "Operation"
-				Me.image.Image = images.Images(0)
+				Me.image.Image = images.Images(4)
 
 			Case "Quality"
-				Me.image.Image = images.Images(0)
+				Me.image.Image = images.Images(5)
 
 		End Select
 	End Sub

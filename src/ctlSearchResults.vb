@@ -106,12 +106,18 @@ select cast(fir.ID as varchar(25)), 'Ticket' as Name, 'Quality' as Type from Fin
 		If found.Count < 50 Then
 			DisplayResults(found)
 		Else
+			For Each old As Control In results.Controls.Cast(Of Control).ToList()
+				old.Dispose()
+			Next
 			results.Controls.Clear()
 		End If
 
 	End Sub
 
     Private Sub DisplayResults(found As List(Of ResultItem))
+        For Each old As Control In results.Controls.Cast(Of Control).ToList()
+            old.Dispose()
+        Next
         results.Controls.Clear()
         Dim ctl As ctlSearchResultItem
 		Dim cntr As Integer = 0

@@ -398,7 +398,7 @@ Public Class frmInventory
                 Try
                     res.Rows.Add(nRow)
                 Catch ex As Exception
-
+                    ErrHandler.ShowErr(ex, "")
                 End Try
             End If
         Next
@@ -473,7 +473,7 @@ Public Class frmInventory
                 aborted = True
             End If
 
-            ' These four updates run in both branches, so references follow newCode whether the
+            ' These five updates run in both branches, so references follow newCode whether the
             ' master row was renamed or merged.
             sql = "update OperationDetailToMatl set MaterialCode=@PARAM1 WHERE MaterialCode=@PARAM0"
             GlobalMSSqlHelper.ExecuteNonQuery(sql, oldCode, newCode)
@@ -490,12 +490,12 @@ Public Class frmInventory
             sql = "update LotMaster set EntityID=@PARAM1, EntityCode=@PARAM1, EntityDesc=@PARAM2 where EntityID=@PARAM0"
             GlobalMSSqlHelper.ExecuteNonQuery(sql, oldCode, newCode, newDescription)
 
-            ' In the merge branch the remaining references move first and the old master rows are
+            sql = "update OperationDefToRawMaterial set MaterialCode=@PARAM1 where MaterialCode=@PARAM0"
+            GlobalMSSqlHelper.ExecuteNonQuery(sql, oldCode, newCode)
+
+            ' In the merge branch the references have moved above and the old master rows are
             ' deleted last, so nothing still points at oldCode once its master rows are gone.
             If aborted Then
-                sql = "update OperationDefToRawMaterial set MaterialCode=@PARAM1 where MaterialCode=@PARAM0"
-                GlobalMSSqlHelper.ExecuteNonQuery(sql, oldCode, newCode)
-
                 sql = "delete from StandartMaterialMaster where MaterialID=@PARAM0"
                 GlobalMSSqlHelper.ExecuteNonQuery(sql, oldCode)
 

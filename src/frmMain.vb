@@ -135,22 +135,27 @@ Public Class frmMain
         Next
     End Sub
     ''' <summary>
-    ''' This handles the form's own Load event. Any exception ends it silently, and every later step
-    ''' is skipped. For example, if CustCommon.dll is missing, the warnings manager stays unset and
-    ''' the help button stays hidden.
+    ''' This handles the form's own Load event. Any exception is shown and ends it, and every later
+    ''' step is skipped. For example, if CustCommon.dll is missing, the warnings manager stays unset
+    ''' and the help button stays hidden.
     ''' </summary>
     Private Sub frmCustomerService_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Dim path As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.System)
             ' ODBCCONF registers a system DSN for SQL Server. Wait is False, so Shell returns at
             ' once and the 1000 ms timeout has no effect.
-            Shell(path & "\ODBCCONF.exe CONFIGDSN " _
-                & Chr(34) & "SQL Server" & Chr(34) & " " _
-                & Chr(34) & "DSN=lorrobex" & "|" _
-                & "Description=DraroVo Reports Connection" & "| " _
-                & "SERVER=192.168.111.151" & "|" _
-                & "Trusted_Connection=No" & "|" _
-                & "Database=lorrobex" & Chr(34), AppWinStyle.Hide, False, 1000)
+            ' A configurator that fails to start is reported, and the window is still built.
+            Try
+                Shell(path & "\ODBCCONF.exe CONFIGDSN " _
+                    & Chr(34) & "SQL Server" & Chr(34) & " " _
+                    & Chr(34) & "DSN=lorrobex" & "|" _
+                    & "Description=DraroVo Reports Connection" & "| " _
+                    & "SERVER=192.168.111.151" & "|" _
+                    & "Trusted_Connection=No" & "|" _
+                    & "Database=lorrobex" & Chr(34), AppWinStyle.Hide, False, 1000)
+            Catch ex As Exception
+                RKbaseCommon.ErrHandler.ShowErr(ex)
+            End Try
 
 
             ' The history list must exist before the bar selection below, because ShowMfgOrder and
@@ -190,7 +195,7 @@ Public Class frmMain
             ' employee IDs.
             If RKbaseCommon.CommonRes.CurrentUser.EmployeeID = 5 OrElse RKbaseCommon.CommonRes.CurrentUser.EmployeeID = 28 OrElse RKbaseCommon.CommonRes.CurrentUser.EmployeeID = 110 Then btnHelp.Visible = True
         Catch ex As Exception
-
+            RKbaseCommon.ErrHandler.ShowErr(ex)
         End Try
     End Sub
     Private Sub InitControls()

@@ -401,8 +401,8 @@ Public Class frmQuality
     ''' Each sheet row needs id, name, category, serial, custodian and department columns. An
     ''' instrument is created only when its ID is not yet in MeasurementInstruments, with a
     ''' calibration interval of 12 and precision of 5. An item row is inserted for every sheet row,
-    ''' so running the import twice inserts the items again. Any error stops the loop without a
-    ''' message and keeps the rows already written.
+    ''' so running the import twice inserts the items again. Any error stops the loop, is shown and
+    ''' keeps the rows already written.
     ''' </summary>
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         Try
@@ -429,12 +429,12 @@ Public Class frmQuality
             Next
         Catch ex As Exception
             Dim msg As String = ex.Message
+            ErrHandler.ShowErr(ex, "")
         End Try
     End Sub
 
     ''' <summary>
-    ''' Runs the report with an empty parameter set; a failure shows nothing and only restores the
-    ''' cursor.
+    ''' Runs the report with an empty parameter set; a failure is shown and the cursor restored.
     ''' </summary>
     Private Sub lblPriority_Clicked(sender As Object, e As EventArgs) Handles lblPriority.Clicked
         Try
@@ -443,6 +443,7 @@ Public Class frmQuality
             Dim rpt As frmRep = RKbaseUIHelper.CreateReport("QCPriorityList.rpt", Nothing, "", MSSqlHelper.GlobalMSSqlHelper.Connection, 0, "", reportParameters, False)
             rpt.Execute()
         Catch ex As Exception
+            ErrHandler.ShowErr(ex, "")
         Finally
             Me.Cursor = Cursors.Default
         End Try

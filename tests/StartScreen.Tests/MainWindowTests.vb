@@ -36,6 +36,23 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub Start_WithoutTheOdbcConfigurator_ShowsTheErrorAndStillBuildsThePanels()
+        ' Started from an empty folder, the configurator that the working directory holds is not found.
+        Dim folder = Environment.CurrentDirectory
+        Environment.CurrentDirectory = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "no-odbcconf")).FullName
+        Try
+            Dim s As StartedScreen = Nothing
+            Dim shown = Opened(Sub() s = New StartedScreen())
+            Using s
+                Assert.StartsWith("Error" & vbLf & "File not found.", Errors(shown))
+                Assert.Same(s.Main.tableMain, CType(s.Panel("frmCustomerServiceLookup"), Form).Parent)
+            End Using
+        Finally
+            Environment.CurrentDirectory = folder
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LauncherAndQualityBars_ShowTheirPanelAndSelectTheirModule()
         Using s As New StartedScreen()
             Click(s.Main.btnQuality)
@@ -139,6 +156,9 @@ Public Class MainWindowTests
             s.Main.txtSearch.Text = "77"
             Assert.False(s.Main.splitData.Panel1Collapsed)
             Assert.Equal({"771", "772", "773", "774", "77M", "77P"}, Hits(s).Select(Function(h) h.Item.ID).OrderBy(Function(x) x).ToArray())
+            Dim first = Hits(s)
+            s.Main.txtSearch.Text = "771"
+            Assert.True(first.All(Function(h) h.IsDisposed))
             Click(Member(s.Main.results, "btnClose"))
             Assert.True(s.Main.splitData.Panel1Collapsed)
             Assert.Equal("", s.Main.txtSearch.Text)
