@@ -6,6 +6,10 @@ Partial Public Class frmCustomerService
     Inherits System.Windows.Forms.UserControl
 
 #Region " Members "
+    ''' <summary>
+    ''' The bold form of each cell font, made on the first paint that needs it and reused after.
+    ''' </summary>
+    Private mBoldFonts As New Dictionary(Of Font, Font)
 #End Region
 
 
@@ -155,13 +159,18 @@ Partial Public Class frmCustomerService
         End Try
     End Sub
 
+    Private Function BoldFont(font As Font) As Font
+        If Not mBoldFonts.ContainsKey(font) Then mBoldFonts(font) = New Font(font, FontStyle.Bold)
+        Return mBoldFonts(font)
+    End Function
+
     Private Sub OnHandFinished_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles dgSalesOrders.CellPainting
         Try
             ' RowIndex -1 is the header row and ColumnIndex -1 the row header; neither has a bound
             ' row to read.
             If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
                 If CommonRes.GetBool(dgSalesOrders.Rows(e.RowIndex).DataBoundItem("IsBlanket")) Then
-                    e.CellStyle.Font = New Font(e.CellStyle.Font, FontStyle.Bold)
+                    e.CellStyle.Font = BoldFont(e.CellStyle.Font)
                     e.CellStyle.ForeColor = Color.Black
                 End If
 
@@ -179,7 +188,7 @@ Partial Public Class frmCustomerService
                     e.CellStyle.BackColor = Color.Red
                     e.CellStyle.ForeColor = Color.White
                     e.CellStyle.SelectionForeColor = Color.White
-                    e.CellStyle.Font = New Font(e.CellStyle.Font, FontStyle.Bold)
+                    e.CellStyle.Font = BoldFont(e.CellStyle.Font)
                 End If
 
                 If dgSalesOrders.Columns(e.ColumnIndex).Name = "EOQ" AndAlso CommonRes.GetDbl(dgSalesOrders.Rows(e.RowIndex).DataBoundItem("EOQ")) > CommonRes.GetDbl(dgSalesOrders.Rows(e.RowIndex).DataBoundItem("OnHandFinished")) Then
@@ -187,7 +196,7 @@ Partial Public Class frmCustomerService
                     e.CellStyle.BackColor = Color.Red
                     e.CellStyle.ForeColor = Color.White
                     e.CellStyle.SelectionForeColor = Color.White
-                    e.CellStyle.Font = New Font(e.CellStyle.Font, FontStyle.Bold)
+                    e.CellStyle.Font = BoldFont(e.CellStyle.Font)
                 End If
             End If
         Catch ex As Exception
@@ -289,7 +298,7 @@ Partial Public Class frmCustomerService
                 ' Bold, red text and the UndeterminedQty highlight apply only to rows flagged
                 ' IsComplete.
                 If e.RowIndex >= 0 AndAlso CommonRes.GetBool(dr("IsComplete")) Then
-                    e.CellStyle.Font = New Font(e.CellStyle.Font, FontStyle.Bold)
+                    e.CellStyle.Font = BoldFont(e.CellStyle.Font)
 
                     ' Red text needs a due date less than 28 days away and Extended below BalQty.
                     ' For example, a part due in 20 days gives DueDate minus 28 as 8 days ago,
@@ -307,7 +316,7 @@ Partial Public Class frmCustomerService
                         e.CellStyle.ForeColor = Color.White
                         e.CellStyle.SelectionForeColor = Color.White
                         e.CellStyle.SelectionBackColor = Color.Red
-                        e.CellStyle.Font = New Font(e.CellStyle.Font, FontStyle.Bold)
+                        e.CellStyle.Font = BoldFont(e.CellStyle.Font)
                     End If
                 End If
 
