@@ -45,7 +45,7 @@ Public Class SidePanelTests
             Assert.Empty(Windows(Sub() Ui.Enter(q.txtShopOrder, "100")))
             Assert.Equal(lots, Tree(q))
             Assert.Equal("mfg_order (key 100) True", Shown(s.Main))
-            ' The operation is shown; frmMain.ShowOperation then fails on its grid (the lead's issue 5).
+            ' The operation is shown; frmMain.ShowOperation then fails on its grid.
             q.txtOperation.Text = "300"
             Windows(Sub() Ui.Invoke(q.txtOperation, "OnKeyDown", New KeyEventArgs(Keys.Enter)))
             Assert.Equal("operation (key 300) True", Shown(s.Main))
