@@ -368,8 +368,8 @@ Public Class frmInventory
     ''' </summary>
     Private Sub ImportNotFound()
 
-        Dim dee As New FoxProHelper(SettingStr("M2M"))
-        Dim dt As DataTable = dee.LoadDataTable("select distinct fpartno, fdescript, fmeasure, fonhand, fnusrqty1 from inmast where fgroup='Mat' and flocate1='RM'", False)
+        Dim fpro As New FoxProHelper(SettingStr("M2M"))
+        Dim dt As DataTable = fpro.LoadDataTable("select distinct fpartno, fdescript, fmeasure, fonhand, fnusrqty1 from inmast where fgroup='Mat' and flocate1='RM'", False)
         Dim res As New DataTable()
         GlobalMSSqlHelper.FillSchema(res, "SELECT * FROM Materials")
 
@@ -415,13 +415,13 @@ Public Class frmInventory
     ''' </summary>
     Private Sub RecalculateCodeAndDescription()
 
-        Dim providerDT As DataTable = GlobalMSSqlHelper.LoadDataTable("select * FROM StandartMaterialMaster where MaterialID like 'Al%'", False)
+        Dim materialsDT As DataTable = GlobalMSSqlHelper.LoadDataTable("select * FROM StandartMaterialMaster where MaterialID like 'Al%'", False)
 
         Dim mDM As New TelvaRaDSManager(GlobalMSSqlHelper.Connection, GlobalMSSqlHelper.Transaction)
         mDM.Init("BOM", "StandartMaterialMaster", New CustCommon.CommonCalcs())
         mDM.LoadRecord("", True)
 
-        For Each row As DataRow In providerDT.Rows
+        For Each row As DataRow In materialsDT.Rows
             mDM.LoadRecord(row("MaterialID"), False)
             ' TypeID is set to "Br" and then to "Al". The second write wins, so swapping these two
             ' lines would save "Br".
@@ -452,7 +452,7 @@ Public Class frmInventory
 
     Private Sub UpdateMaterialCode(oldCode As String, newCode As String, newDescription As String)
         Dim sql As String
-        Dim aborted As Boolean = False
+        Dim newCodeExists As Boolean = False
         Try
             ' All statements below share this transaction. Any failure rolls every table back to
             ' its state before the call.
@@ -470,7 +470,7 @@ Public Class frmInventory
                 sql = "update StandartMaterialMaster set MaterialID=@PARAM1 where MaterialID=@PARAM0"
                 GlobalMSSqlHelper.ExecuteNonQuery(sql, oldCode, newCode)
             Else
-                aborted = True
+                newCodeExists = True
             End If
 
             ' These five updates run in both branches, so references follow newCode whether the
@@ -495,7 +495,7 @@ Public Class frmInventory
 
             ' In the merge branch the references have moved above and the old master rows are
             ' deleted last, so nothing still points at oldCode once its master rows are gone.
-            If aborted Then
+            If newCodeExists Then
                 sql = "delete from StandartMaterialMaster where MaterialID=@PARAM0"
                 GlobalMSSqlHelper.ExecuteNonQuery(sql, oldCode)
 
