@@ -1,5 +1,5 @@
 Namespace My
-    ' The start: signs in through the launcher stand-in, points the framework's SQL helper at the database named
+    ' The start: signs in through the launcher, points the framework's SQL helper at the database named
     ' in App.config and opens the start screen with the launcher embedded.
     Partial Friend Class MyApplication
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>
