@@ -147,13 +147,13 @@ Public Class ctlLotStructure
     ''' </summary>
     Private Function FindLot(parent As TreeNode, tag As String) As TreeNode
 
-        For Each sub1 As TreeNode In parent.Nodes
+        For Each child As TreeNode In parent.Nodes
             Dim foundNode As TreeNode = Nothing
 
-            If sub1.Tag.ToString.Contains(tag) Then
-                foundNode = sub1
+            If child.Tag.ToString.Contains(tag) Then
+                foundNode = child
             Else
-                foundNode = FindLot(sub1, tag)
+                foundNode = FindLot(child, tag)
             End If
 
             If foundNode IsNot Nothing Then Return foundNode

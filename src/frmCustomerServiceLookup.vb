@@ -386,12 +386,12 @@ Public Class frmCustomerServiceLookup
         End If
     End Sub
     Private Sub ProcessTimeCard_Entered()
-        Dim val As Integer
+        Dim timeCardID As Integer
         ' Empty or non-numeric text resets the time card to 0. Enter and leaving the box both run
         ' this.
-        If Not String.IsNullOrEmpty(txtTimeCard.Text) AndAlso Integer.TryParse(txtTimeCard.Text, val) Then
+        If Not String.IsNullOrEmpty(txtTimeCard.Text) AndAlso Integer.TryParse(txtTimeCard.Text, timeCardID) Then
             ClearAll(txtTimeCard)
-            TimeCard = val
+            TimeCard = timeCardID
         Else
             TimeCard = 0
         End If

@@ -515,9 +515,9 @@ Public Class frmMain
         If addHistory Then Me.AddHistory(RKbaseControlLib.ctlView.Views.material, id)
     End Sub
     Private Sub ShowPart(id As String)
-        Dim module1 As RKbaseCommon.CommonRes.IRKbaseAction = RKbaseCommon.CommonRes.LoadProgram("ComponentDefinition", "BOM")
+        Dim componentProgram As RKbaseCommon.CommonRes.IRKbaseAction = RKbaseCommon.CommonRes.LoadProgram("ComponentDefinition", "BOM")
         ' The part opens in its own window and gets no history entry.
-        Dim partForm As Form = module1.DoAction("edit_component", id)
+        Dim partForm As Form = componentProgram.DoAction("edit_component", id)
         partForm.Show()
     End Sub
     Private Sub SaveSelection()
@@ -673,10 +673,10 @@ Public Class frmMain
     ''' </summary>
     Private Sub btnPopOut_Click(sender As Object, e As EventArgs) Handles btnPopOut.Click
         Try
-            Dim asm As New Global.Launcher.frmMain
-            asm.UserName = CObj(mLauncher).UserName
-            asm.Password = CObj(mLauncher).Password
-            asm.ShowDialog()
+            Dim launcherForm As New Global.Launcher.frmMain
+            launcherForm.UserName = CObj(mLauncher).UserName
+            launcherForm.Password = CObj(mLauncher).Password
+            launcherForm.ShowDialog()
 
         Catch ex As Exception
 
@@ -921,11 +921,11 @@ Public Class frmMain
 
         End With
     End Sub
-    Private Sub mfrmWarnings_StatusChanged(obj As Integer) Handles mFrmWarnings.StatusChanged
+    Private Sub mfrmWarnings_StatusChanged(count As Integer) Handles mFrmWarnings.StatusChanged
         ' A count of 3 shows "Notifications (3)" and flashes the taskbar button once. Zero or less
         ' hides the button.
-        If obj > 0 Then
-            btnNotifications.Text = String.Format("Notifications ({0})", obj)
+        If count > 0 Then
+            btnNotifications.Text = String.Format("Notifications ({0})", count)
             btnNotifications.Visible = True
             FlashWindow(Me, enuFlashOptions.FLASHW_TRAY, 1)
         Else
@@ -939,10 +939,10 @@ Public Class frmMain
         Try
             ' GetValues returns Nothing for a missing key, so indexing it throws and the error
             ' goes to ShowErr.
-            Dim usr As String = Configuration.ConfigurationManager.AppSettings.GetValues("ViewsPath")(0)
-            usr = Path.Combine(usr, "DraroVo.pdf")
+            Dim helpPath As String = Configuration.ConfigurationManager.AppSettings.GetValues("ViewsPath")(0)
+            helpPath = Path.Combine(helpPath, "DraroVo.pdf")
             ' The PDF opens in whatever application the shell associates with it.
-            Diagnostics.Process.Start(usr)
+            Diagnostics.Process.Start(helpPath)
         Catch ex As Exception
             RKbaseCommon.ErrHandler.ShowErr(ex)
         End Try

@@ -96,7 +96,7 @@ Public Class frmManufacturing
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkFix.LinkClicked
-        Dim ex As New MSExcelHelper("C:\Users\User1\Documents\list2.xlsx")
+        Dim excel As New MSExcelHelper("C:\Users\User1\Documents\list2.xlsx")
         Dim dta As DataTable = MSSqlHelper.GlobalMSSqlHelper.LoadDataTable("select * from _temp where old like '02-16%' or old like '02-17%'", False)
     End Sub
 End Class

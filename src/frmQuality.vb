@@ -467,13 +467,13 @@ Public Class frmQuality
             Dim sqlQuery As String = " select count(*) from vOperDetlInQC o " &
             "join MfgOrder2MfgLot m2l ON m2l.MfgLotID=o.MfgLotID " &
             "join MfgOrder m ON m.MfgOrderID=m2l.MfgOrderID where m.Priority>2"
-            Dim pLs As Integer = CommonRes.GetInt(MSSqlHelper.GlobalMSSqlHelper.ExecuteScalar(sqlQuery, False))
-            If pLs > 0 Then
+            Dim priorityCount As Integer = CommonRes.GetInt(MSSqlHelper.GlobalMSSqlHelper.ExecuteScalar(sqlQuery, False))
+            If priorityCount > 0 Then
                 lblPriority.LabelForeColor = Color.Red
             Else
                 lblPriority.LabelForeColor = Color.Black
             End If
-            lblPriority.Text = String.Format("Priority List ({0})", pLs)
+            lblPriority.Text = String.Format("Priority List ({0})", priorityCount)
         Catch ex As Exception
             Dim msg As String = ex.Message
         End Try
