@@ -147,12 +147,12 @@ Public Class frmMain
             ' A configurator that fails to start is reported, and the window is still built.
             Try
                 Shell(path & "\ODBCCONF.exe CONFIGDSN " _
-                    & Chr(34) & "SQL Server" & Chr(34) & " " _
-                    & Chr(34) & "DSN=lorrobex" & "|" _
+                    & ControlChars.Quote & "SQL Server" & ControlChars.Quote & " " _
+                    & ControlChars.Quote & "DSN=lorrobex" & "|" _
                     & "Description=DraroVo Reports Connection" & "| " _
                     & "SERVER=192.168.111.151" & "|" _
                     & "Trusted_Connection=No" & "|" _
-                    & "Database=lorrobex" & Chr(34), AppWinStyle.Hide, False, 1000)
+                    & "Database=lorrobex" & ControlChars.Quote, AppWinStyle.Hide, False, 1000)
             Catch ex As Exception
                 RKbaseCommon.ErrHandler.ShowErr(ex)
             End Try
