@@ -202,7 +202,7 @@ Public Class frmQuality
     End Sub
 
     Private Sub txtTimeCard_Validated(sender As Object, e As EventArgs) Handles txtTimeCard.Validated
-        Dim timeCardID As String
+        Dim timeCardID As Integer
         Try
             ' Loads on leaving the field only if the text was edited since the last load.
             If Integer.TryParse(txtTimeCard.Text, timeCardID) AndAlso timeCard_Change Then
