@@ -268,8 +268,6 @@ WHERE ms.fsono=@PARAM0 AND ms.fpartno=@PARAM1 AND ms.frelease<>'000'"
         Dim dvRelease As New DataView(dsM2m.Tables("SalesOrderRelease"))
         Dim dvDetSql As New DataView(dsm.DS.Tables("SalesOrderRelease"))
 
-        Dim index As Integer
-
         If dsM2m.Tables("SalesOrderDetail").Rows.Count <> dsm.DS.Tables("SalesOrderDetail").Rows.Count Then
             result &= String.Format("{0}:{1} - SalesOrderDetail count mismatch", exact, m2m) & vbCrLf
             Return False
@@ -721,9 +719,7 @@ WHERE Action = 'ShippingBacklog' AND EmplID=@PARAM0"
 
     Private Function CrossMatchParts() As DataTable
         Dim excel As New MSExcelHelper("C:\Users\Daltarix\SkyDrive\WELMENO.xlsx")
-        Dim dt As DataTable = excel.LoadDataTable("select part_number, location, exact, revision from [inventory$]", False)
-
-        Return dt
+        Return excel.LoadDataTable("select part_number, location, exact, revision from [inventory$]", False)
 
     End Function
 
