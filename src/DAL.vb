@@ -254,8 +254,7 @@ Public Class DAL
 
     Public Shared Function GetWorkUnits() As DataTable
         Dim sel = "SELECT w2g.WorkUnitsID, w2g.GroupID, wu.Description, wu.DepartmentID FROM WorkUnit2Group w2g JOIN WorkUnits wu ON wu.WorkUnitsID=w2g.WorkUnitsID WHERE wu.Status='A' ORDER BY GroupID,WorkUnitsID"
-        Dim tbl As DataTable = GlobalMSSqlHelper.LoadDataTable(sel)
-        Return tbl
+        Return GlobalMSSqlHelper.LoadDataTable(sel)
     End Function
 
     Public Shared Function _GetWorkUnits(workCenterID As String) As List(Of Integer)
@@ -278,9 +277,7 @@ Public Class DAL
 
     Public Shared Function _GetWorkCalendar(workUnitID As Integer) As DataTable
         Dim sel = "SELECT * FROM WorkCalendar WHERE WorkUnitsID=@PARAM0"
-        Dim tbl As DataTable = GlobalMSSqlHelper.LoadDataTable(sel, False, workUnitID)
-
-        Return tbl
+        Return GlobalMSSqlHelper.LoadDataTable(sel, False, workUnitID)
     End Function
 
     Public Shared Function GetOperationDetails2(operationDetailID As Long) As DataTable
@@ -330,16 +327,13 @@ Public Class DAL
 
         Dim sel As String = "SELECT SUM(fir.GoodQty) FROM FinalInspectionHeader fih JOIN FinalInspectionRun fir ON fir.FinalInspectionHeaderID=fih.ID WHERE fih.OperationDetailID=@PARAM0"
 
-        Dim obj = GlobalMSSqlHelper.ExecuteScalar(sel, operationDetailID)
-        res = GetInt(obj)
+        res = GetInt(GlobalMSSqlHelper.ExecuteScalar(sel, operationDetailID))
         Return res
     End Function
 
     Public Shared Function GetShopOrderPartners() As DataTable
         Dim sel As String = "SELECT DISTINCT p.PartnersID, p.PartnerName FROM MfgOrder mo JOIN SalesOrderHeader soh ON soh.SalesOrderHeaderID=exact.fGetMfgOrderSO(mo.MfgOrderID) JOIN Partners p ON p.PartnersID = soh.PartnersID"
-        Dim tbl As DataTable = GlobalMSSqlHelper.LoadDataTable(sel)
-
-        Return tbl
+        Return GlobalMSSqlHelper.LoadDataTable(sel)
     End Function
 
     Public Shared Function GetPartner(partnersID As Integer) As DataTable
