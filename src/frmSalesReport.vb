@@ -44,8 +44,7 @@ Public Class frmSalesReport
                 separator = ", "
                 partsCount += 1
             Next
-            Dim defLabelStr = "Parts Count: {0}"
-            Label5.Text = String.Format(defLabelStr, partsCount)
+            Label5.Text = String.Format("Parts Count: {0}", partsCount)
             txtParts.Text = partsStr
 
         Catch ex As Exception
