@@ -6,24 +6,9 @@ Imports CustCommon.DAL
 Partial Public Class frmCustomerService
     Inherits System.Windows.Forms.UserControl
 
-#Region "Power Search Filter"
-
-
-#End Region
-
 #Region "Dashboards"
 
 #Region "Sales Order Dashboard"
-
-#Region "    General"
-
-#Region "    Heading Controls"
-
-
-
-#End Region
-
-#End Region
 
 #Region "    Sales Orders Grid"
 
@@ -60,13 +45,6 @@ Partial Public Class frmCustomerService
 #End Region
 
 #Region "Shop Order Dashboard"
-
-#Region "    Shop Orders Heading Controls"
-
-
-
-
-#End Region
 
 #Region "Shop Orders Grid"
     Private Sub dgShopOrders_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgShopOrders.CellContentClick
@@ -115,10 +93,6 @@ Partial Public Class frmCustomerService
             ErrHandler.ShowErr(ex, "")
         End Try
     End Sub
-
-#End Region
-
-#Region "Printing"
 
 #End Region
 
@@ -171,17 +145,6 @@ Partial Public Class frmCustomerService
     End Sub
 
 #End Region
-
-#End Region
-
-#Region "Links"
-
-
-
-#End Region
-
-#Region "Lookup Filter"
-
 
 #End Region
 
@@ -269,11 +232,6 @@ Partial Public Class frmCustomerService
     End Sub
 #End Region
 
-#Region "Order time entry sub form"
-
-
-#End Region
-
 #Region "Time entry events"
 
     Private Sub txtOperID_KeyPress(sender As Object, e As KeyEventArgs)
@@ -351,21 +309,6 @@ Partial Public Class frmCustomerService
 
 #End Region
 
-
-#Region "ShopOrder-Report"
-
-
-#End Region
-
-#Region "Purchase Order Picker"
-
-
-#End Region
-
-#Region "Order Holds"
-
-
-#End Region
 
 #Region "Part Inventory Dashboard"
 
@@ -496,9 +439,6 @@ Partial Public Class frmCustomerService
             ErrHandler.ShowErr(ex, "")
         End Try
     End Sub
-
-#Region "Outside"
-#End Region
 
 #End Region
 

@@ -7,16 +7,6 @@ Imports RKbaseControlLib.Utilities
 Partial Public Class frmCustomerService
     Inherits System.Windows.Forms.UserControl
 
-#Region " CONSTANTS "
-
-#End Region
-
-#Region " ATTRIBUTES "
-
-#End Region
-    
-
-
 #Region " PROCEDURES "
 
 

@@ -8,9 +8,6 @@ Imports RKbaseControlLib
 Partial Public Class frmCustomerService
     Inherits System.Windows.Forms.UserControl
 
-#Region "Interface"
-#End Region
-
     Public Property Filter() As frmCustomerServiceLookup
         Get
             Return mFilter
