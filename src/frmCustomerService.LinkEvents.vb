@@ -10,13 +10,13 @@ Partial Public Class frmCustomerService
             If e.RowIndex < 0 Then Exit Sub
             ' Links are chosen by DataPropertyName, so columns can be reordered or retitled
             ' freely. Renaming a bound field silently drops its link.
-            Select Case dgOutside.columns(e.ColumnIndex).DataPropertyName
+            Select Case dgOutside.Columns(e.ColumnIndex).DataPropertyName
                 Case "ID"
-                    LorrobexCommon.ShowDrawing((dgOutside.rows(e.RowIndex).DataBoundItem("ID")))
+                    LorrobexCommon.ShowDrawing((dgOutside.Rows(e.RowIndex).DataBoundItem("ID")))
                 Case "POHeaderID"
-                    LorrobexCommon.ShowPurchaseOrder((dgOutside.rows(e.RowIndex).DataBoundItem("POHeaderID")))
+                    LorrobexCommon.ShowPurchaseOrder((dgOutside.Rows(e.RowIndex).DataBoundItem("POHeaderID")))
                 Case "MfgOrderID"
-                    LorrobexCommon.ShowShopOrder((dgOutside.rows(e.RowIndex).DataBoundItem("MfgOrderID")))
+                    LorrobexCommon.ShowShopOrder((dgOutside.Rows(e.RowIndex).DataBoundItem("MfgOrderID")))
             End Select
         Catch ex As Exception
             ' Any failure in opening the linked record is shown to the user here rather than
@@ -28,22 +28,22 @@ Partial Public Class frmCustomerService
     Private Sub dgShippingHistory_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgShippingHistory.CellContentClick
         Try
             If e.RowIndex < 0 Then Exit Sub
-            Select Case dgShippingHistory.columns(e.ColumnIndex).DataPropertyName
+            Select Case dgShippingHistory.Columns(e.ColumnIndex).DataPropertyName
                 Case "ClassID"
-                    LorrobexCommon.ShowDrawing((dgShippingHistory.rows(e.RowIndex).DataBoundItem("ClassID")))
+                    LorrobexCommon.ShowDrawing((dgShippingHistory.Rows(e.RowIndex).DataBoundItem("ClassID")))
                 Case "SalesOrderHeaderID"
-                    LorrobexCommon.ShowSalesOrder((dgShippingHistory.rows(e.RowIndex).DataBoundItem("SalesOrderHeaderID")))
+                    LorrobexCommon.ShowSalesOrder((dgShippingHistory.Rows(e.RowIndex).DataBoundItem("SalesOrderHeaderID")))
                 Case "TrackingID"
                     ' The tracking link needs ShippingAgentID as well as TrackingID. A row bound
                     ' without the agent field fails here and is reported through ErrHandler.
-                    LorrobexCommon.ShowTrackingInfo((dgShippingHistory.rows(e.RowIndex).DataBoundItem("ShippingAgentID")), dgShippingHistory.rows(e.RowIndex).DataBoundItem("TrackingID"))
+                    LorrobexCommon.ShowTrackingInfo((dgShippingHistory.Rows(e.RowIndex).DataBoundItem("ShippingAgentID")), dgShippingHistory.Rows(e.RowIndex).DataBoundItem("TrackingID"))
                 Case "WarehouseRequestHeaderID"
-                    LorrobexCommon.ShowWarehouseRequest((dgShippingHistory.rows(e.RowIndex).DataBoundItem("WarehouseRequestHeaderID")))
+                    LorrobexCommon.ShowWarehouseRequest((dgShippingHistory.Rows(e.RowIndex).DataBoundItem("WarehouseRequestHeaderID")))
                 Case "CustomerPONo"
                     ' The CustomerPONo column opens the order from ExternalID and
                     ' SalesOrderReleaseID, not from the displayed PO number. Both fields must be
                     ' in the bound row.
-                    LorrobexCommon.ShowPOOrder((dgShippingHistory.rows(e.RowIndex).DataBoundItem("ExternalID")), dgShippingHistory.rows(e.RowIndex).DataBoundItem("SalesOrderReleaseID"))
+                    LorrobexCommon.ShowPOOrder((dgShippingHistory.Rows(e.RowIndex).DataBoundItem("ExternalID")), dgShippingHistory.Rows(e.RowIndex).DataBoundItem("SalesOrderReleaseID"))
             End Select
         Catch ex As Exception
             Call ErrHandler.ShowErr(ex)
@@ -53,9 +53,9 @@ Partial Public Class frmCustomerService
     Private Sub dgPartPOs_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgPartPOs.CellContentClick
         Try
             If e.RowIndex < 0 Then Exit Sub
-            Select Case dgPartPOs.columns(e.ColumnIndex).DataPropertyName
+            Select Case dgPartPOs.Columns(e.ColumnIndex).DataPropertyName
                 Case "POHeaderID"
-                    LorrobexCommon.ShowPurchaseOrder((dgPartPOs.rows(e.RowIndex).DataBoundItem("POHeaderID")))
+                    LorrobexCommon.ShowPurchaseOrder((dgPartPOs.Rows(e.RowIndex).DataBoundItem("POHeaderID")))
             End Select
         Catch ex As Exception
             Call ErrHandler.ShowErr(ex)
@@ -65,9 +65,9 @@ Partial Public Class frmCustomerService
     Private Sub dgPartInventory_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgPartInventory.CellContentClick
         Try
             If e.RowIndex < 0 Then Exit Sub
-            Select Case dgPartInventory.columns(e.ColumnIndex).DataPropertyName
+            Select Case dgPartInventory.Columns(e.ColumnIndex).DataPropertyName
                 Case "LotNo"
-                    LorrobexCommon.ShowInventoryLot(dgPartInventory.rows(e.RowIndex).DataBoundItem("LotNo"))
+                    LorrobexCommon.ShowInventoryLot(dgPartInventory.Rows(e.RowIndex).DataBoundItem("LotNo"))
             End Select
         Catch ex As Exception
             Call ErrHandler.ShowErr(ex)
@@ -77,9 +77,9 @@ Partial Public Class frmCustomerService
     Private Sub dgMatlInventory_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgMatlInventory.CellContentClick
         Try
             If e.RowIndex < 0 Then Exit Sub
-            Select Case dgMatlInventory.columns(e.ColumnIndex).DataPropertyName
+            Select Case dgMatlInventory.Columns(e.ColumnIndex).DataPropertyName
                 Case "LotNo"
-                    LorrobexCommon.ShowInventoryLot(dgMatlInventory.rows(e.RowIndex).DataBoundItem("LotNo"))
+                    LorrobexCommon.ShowInventoryLot(dgMatlInventory.Rows(e.RowIndex).DataBoundItem("LotNo"))
             End Select
         Catch ex As Exception
             Call ErrHandler.ShowErr(ex)
@@ -89,9 +89,9 @@ Partial Public Class frmCustomerService
     Private Sub dgMatlPOs_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgMatlPOs.CellContentClick
         Try
             If e.RowIndex < 0 Then Exit Sub
-            Select Case dgMatlPOs.columns(e.ColumnIndex).DataPropertyName
+            Select Case dgMatlPOs.Columns(e.ColumnIndex).DataPropertyName
                 Case "POHeaderID"
-                    LorrobexCommon.ShowPurchaseOrder((dgMatlPOs.rows(e.RowIndex).DataBoundItem("POHeaderID")))
+                    LorrobexCommon.ShowPurchaseOrder((dgMatlPOs.Rows(e.RowIndex).DataBoundItem("POHeaderID")))
             End Select
         Catch ex As Exception
             Call ErrHandler.ShowErr(ex)
@@ -159,25 +159,25 @@ Partial Public Class frmCustomerService
     Private Sub dgReceivedServices_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgReceivedServices.CellContentClick
         Try
             If e.RowIndex < 0 Then Exit Sub
-            Select Case dgReceivedServices.columns(e.ColumnIndex).DataPropertyName
+            Select Case dgReceivedServices.Columns(e.ColumnIndex).DataPropertyName
                 Case "ReceiptID"
-                    LorrobexCommon.ShowReceipt((dgReceivedServices.rows(e.RowIndex).DataBoundItem("ReceiptID")))
+                    LorrobexCommon.ShowReceipt((dgReceivedServices.Rows(e.RowIndex).DataBoundItem("ReceiptID")))
                 Case "POHeaderID"
-                    LorrobexCommon.ShowPurchaseOrder(dgReceivedServices.rows(e.RowIndex).DataBoundItem("POHeaderID"))
+                    LorrobexCommon.ShowPurchaseOrder(dgReceivedServices.Rows(e.RowIndex).DataBoundItem("POHeaderID"))
                 Case "OperationDetailID"
-                    LorrobexCommon.ShowOperationDetail(CLng(dgReceivedServices.rows(e.RowIndex).DataBoundItem("OperationDetailID")))
+                    LorrobexCommon.ShowOperationDetail(CLng(dgReceivedServices.Rows(e.RowIndex).DataBoundItem("OperationDetailID")))
                 Case "SalesOrderHeaderID"
-                    LorrobexCommon.ShowSalesOrder(dgReceivedServices.rows(e.RowIndex).DataBoundItem("SalesOrderHeaderID"))
+                    LorrobexCommon.ShowSalesOrder(dgReceivedServices.Rows(e.RowIndex).DataBoundItem("SalesOrderHeaderID"))
                 Case "MfgOrderID"
-                    LorrobexCommon.ShowShopOrder(dgReceivedServices.rows(e.RowIndex).DataBoundItem("MfgOrderID"))
+                    LorrobexCommon.ShowShopOrder(dgReceivedServices.Rows(e.RowIndex).DataBoundItem("MfgOrderID"))
                 Case "Name"
                     ' The Name column opens the operation definition by OperationID, not by the
                     ' displayed name.
-                    LorrobexCommon.ShowOperationDef(dgReceivedServices.rows(e.RowIndex).DataBoundItem("OperationID"))
+                    LorrobexCommon.ShowOperationDef(dgReceivedServices.Rows(e.RowIndex).DataBoundItem("OperationID"))
                 Case "PackingNotesNo"
                     ' Only positive document IDs open a file. Zero or negative values leave the
                     ' click doing nothing.
-                    Dim nDocID = CommonRes.GetInt(dgReceivedServices.rows(e.RowIndex).DataBoundItem("PackingNotes_DocumentID"))
+                    Dim nDocID = CommonRes.GetInt(dgReceivedServices.Rows(e.RowIndex).DataBoundItem("PackingNotes_DocumentID"))
                     If nDocID > 0 Then
                         FileTransferHelper.ShowDocument(nDocID, CommonRes.CurrentUser.EmployeeID)
                     End If
@@ -263,13 +263,13 @@ Partial Public Class frmCustomerService
             ' The operation code is read for every clicked column, but only the SourceHeaderID
             ' case uses it, to pick which source document to open.
             Dim sOpCode As String = dgMovement.Rows(e.RowIndex).DataBoundItem("OperationCode")
-            Select Case dgMovement.columns(e.ColumnIndex).DataPropertyName
+            Select Case dgMovement.Columns(e.ColumnIndex).DataPropertyName
                 Case "LotNo"
                     ' The LotNo column opens the lot by LotMasterID, not by the LotNo text that
                     ' the inventory grids pass, so the bound data must carry LotMasterID.
-                    LorrobexCommon.ShowInventoryLot(dgMovement.rows(e.RowIndex).DataBoundItem("LotMasterID"))
+                    LorrobexCommon.ShowInventoryLot(dgMovement.Rows(e.RowIndex).DataBoundItem("LotMasterID"))
                 Case "SourceHeaderID"
-                    LorrobexCommon.ShowWarehouseOperationSource(sOpCode, dgMovement.rows(e.RowIndex).DataBoundItem("SourceHeaderID"))
+                    LorrobexCommon.ShowWarehouseOperationSource(sOpCode, dgMovement.Rows(e.RowIndex).DataBoundItem("SourceHeaderID"))
                 Case "Title"
                     ' The field name is read exactly as spelled here, so it must match the column
                     ' name in the movement data. Values that are not positive open nothing.
@@ -286,11 +286,11 @@ Partial Public Class frmCustomerService
     Private Sub dgServiceCerts_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgServiceCerts.CellContentClick
         Try
             If e.RowIndex < 0 Then Exit Sub
-            Select Case dgServiceCerts.columns(e.ColumnIndex).DataPropertyName
+            Select Case dgServiceCerts.Columns(e.ColumnIndex).DataPropertyName
                 Case "ReceiptID"
-                    LorrobexCommon.ShowReceipt((dgServiceCerts.rows(e.RowIndex).DataBoundItem("ReceiptID")))
+                    LorrobexCommon.ShowReceipt((dgServiceCerts.Rows(e.RowIndex).DataBoundItem("ReceiptID")))
                 Case "POHeaderID"
-                    LorrobexCommon.ShowPurchaseOrder((dgServiceCerts.rows(e.RowIndex).DataBoundItem("POHeaderID")))
+                    LorrobexCommon.ShowPurchaseOrder((dgServiceCerts.Rows(e.RowIndex).DataBoundItem("POHeaderID")))
                 Case "PackingNotes_DocumentID"
                     Dim nDocID = CommonRes.GetInt(dgServiceCerts.Rows(e.RowIndex).DataBoundItem("PackingNotes_DocumentID"))
                     If nDocID > 0 Then

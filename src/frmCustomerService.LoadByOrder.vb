@@ -12,10 +12,10 @@ Partial Public Class frmCustomerService
     Private Sub LateMaterialPurchaseOrders()
         dtMaterials.Clear()
         dtMatlInventory.Clear()
-        dtMAtlPOs.Clear()
+        dtMatlPOs.Clear()
 
         dgMaterials.DataSource = dtMaterials
-        dgMatlPOs.DataSource = dtMAtlPOs
+        dgMatlPOs.DataSource = dtMatlPOs
         dgMatlInventory.DataSource = dtMatlInventory
     End Sub
 
@@ -224,7 +224,7 @@ Partial Public Class frmCustomerService
         For Each dr As DataRow In dtMaterials.Rows
             codes.Add(dr("MaterialCode"))
         Next
-        dtMAtlPOs = DAL.GetPurchaseOrders(codes)
+        dtMatlPOs = DAL.GetPurchaseOrders(codes)
         dtMatlInventory = DAL.GetMaterialLots(codes)
     End Sub
 
@@ -251,7 +251,7 @@ Partial Public Class frmCustomerService
         If Not dtOpers Is Nothing Then dtOpers.Clear()
         If Not dtTC Is Nothing Then dtTC.Clear()
         If Not dtMaterials Is Nothing Then dtMaterials.Clear()
-        If Not dtMAtlPOs Is Nothing Then dtMAtlPOs.Clear()
+        If Not dtMatlPOs Is Nothing Then dtMatlPOs.Clear()
         If Not dtMatlInventory Is Nothing Then dtMatlInventory.Clear()
         If Not mReceived Is Nothing Then mReceived.Clear()
         If Not dtOutside Is Nothing Then dtOutside.Clear()

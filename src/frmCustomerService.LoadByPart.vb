@@ -258,9 +258,9 @@ Partial Class frmCustomerService
             lblMaterials.Text = String.Format("Materials ({0})", dtMaterials.Rows.Count)
         End If
 
-        If dtMAtlPOs IsNot Nothing Then
-            dgMatlPOs.Bind(dtMAtlPOs)
-            lblPurchaseOrders.Text = String.Format("Purchase Orders ({0})", dtMAtlPOs.Rows.Count)
+        If dtMatlPOs IsNot Nothing Then
+            dgMatlPOs.Bind(dtMatlPOs)
+            lblPurchaseOrders.Text = String.Format("Purchase Orders ({0})", dtMatlPOs.Rows.Count)
         End If
 
         If dtMatlInventory IsNot Nothing Then
@@ -493,7 +493,7 @@ Partial Class frmCustomerService
 
             LoadMaterialDetails()
             ' Here FillPOs takes shop order IDs, while NegativeAvailability passes material codes.
-            DAL.FillPOs(dtMAtlPOs, orderIDs)
+            DAL.FillPOs(dtMatlPOs, orderIDs)
         End If
 
         If dtParts IsNot Nothing Then
@@ -543,9 +543,9 @@ Partial Class frmCustomerService
             Ids.Add(row("MaterialCode").ToString)
         Next
         LoadMaterialDetails()
-        DAL.FillPOs(dtMAtlPOs, Ids)
+        DAL.FillPOs(dtMatlPOs, Ids)
         dgMaterials.DataSource = dtMaterials
-        dgMatlPOs.DataSource = dtMAtlPOs
+        dgMatlPOs.DataSource = dtMatlPOs
         dgMatlInventory.DataSource = dtMatlInventory
     End Sub
 End Class

@@ -65,11 +65,7 @@ Partial Public Class frmCustomerService
     Private dtParts As DataTable
     Private dtPartInventory As DataTable
     Private dtPartPOs As DataTable
-    ''' <summary>
-    ''' Visual Basic names are case-insensitive, so dtMAtlPOs and dtMatlPOs are the same identifier.
-    ''' A new member spelled either way would clash with this field.
-    ''' </summary>
-    Private dtMAtlPOs As DataTable
+    Private dtMatlPOs As DataTable
     Private dtMaterials As DataTable
     Private dtMatlInventory As DataTable
     Private dtMaterialCerts As DataTable
