@@ -59,9 +59,9 @@ Partial Class frmCustomerService
         ddcol.HeaderText = "Operation Code"
         ' The drop-down maps the stored OperationCode ID to its Name. A value missing from this
         ' list raises the grid's DataError event. The list is fetched again on every call.
-        CType(ddcol, DataGridViewComboBoxColumn).DataSource = CommonDAL.GetWHOperationCodes
-        CType(ddcol, DataGridViewComboBoxColumn).DisplayMember = "Name"
-        CType(ddcol, DataGridViewComboBoxColumn).ValueMember = "ID"
+        ddcol.DataSource = CommonDAL.GetWHOperationCodes
+        ddcol.DisplayMember = "Name"
+        ddcol.ValueMember = "ID"
         ddcol.Width = 150
         dgMovement.Columns.Add(ddcol)
 
@@ -218,7 +218,6 @@ Partial Class frmCustomerService
     End Sub
 
     Private Sub InitPOGrid()
-        Dim col As RKbaseTextColumn
     End Sub
 
     Private Sub SetDataSource()
