@@ -358,9 +358,9 @@ Partial Public Class frmCustomerService
                     ' Each part row takes the Quantity of the first component row with the same
                     ' ClassID. A part with no matching component keeps a null Count.
                     For Each row As DataRow In dtAssemblyComponents.Rows
-                        For Each r0 As DataRow In dtComponents.Rows
-                            If r0("ClassID") = row("ClassID") Then
-                                row("Count") = r0("Quantity")
+                        For Each componentRow As DataRow In dtComponents.Rows
+                            If componentRow("ClassID") = row("ClassID") Then
+                                row("Count") = componentRow("Quantity")
                                 Exit For
                             End If
                         Next

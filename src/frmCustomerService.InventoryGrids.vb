@@ -37,17 +37,17 @@ Partial Public Class frmCustomerService
             Dim column As RKbaseControlLib.RKbaseTextColumn
             ' A DataGridViewLinkColumn draws the value as link text and raises CellContentClick
             ' when that text is clicked.
-            Dim NAME As New DataGridViewLinkColumn
+            Dim partNoCol As New DataGridViewLinkColumn
             ' Name and DataPropertyName are kept equal throughout, so the field name also finds
             ' the column by name in Columns.
-            NAME.Name = "ID"
-            NAME.DataPropertyName = "ID"
-            NAME.HeaderText = "Part No."
-            NAME.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+            partNoCol.Name = "ID"
+            partNoCol.DataPropertyName = "ID"
+            partNoCol.HeaderText = "Part No."
+            partNoCol.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
             ' Fill columns share the width by weight: the weights here total 855, so Description
             ' (200) gets about 23% of the width and Rev (70) about 8%.
-            NAME.FillWeight = 100
-            .Columns.Add(NAME)
+            partNoCol.FillWeight = 100
+            .Columns.Add(partNoCol)
 
             column = New RKbaseControlLib.RKbaseTextColumn
             column.Name = "Revision"
@@ -141,13 +141,13 @@ Partial Public Class frmCustomerService
             Dim Column As RKbaseControlLib.RKbaseTextColumn
 
             ' Lot No. is the only link in this list, so only the lot cell opens details.
-            Dim NAME As New DataGridViewLinkColumn
-            NAME.Name = "LotNo"
-            NAME.DataPropertyName = "LotNo"
-            NAME.HeaderText = "Lot No."
-            NAME.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
-            NAME.FillWeight = 100
-            .Columns.Add(NAME)
+            Dim lotNoCol As New DataGridViewLinkColumn
+            lotNoCol.Name = "LotNo"
+            lotNoCol.DataPropertyName = "LotNo"
+            lotNoCol.HeaderText = "Lot No."
+            lotNoCol.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+            lotNoCol.FillWeight = 100
+            .Columns.Add(lotNoCol)
 
             Column = New RKbaseControlLib.RKbaseTextColumn
             Column.Name = "Qty"
@@ -263,14 +263,14 @@ Partial Public Class frmCustomerService
 
             Dim column As RKbaseControlLib.RKbaseTextColumn
             ' The PO number is the link; the other PO columns are plain text.
-            Dim Name As New DataGridViewLinkColumn
-            Name.Name = "POHeaderID"
-            Name.DataPropertyName = "POHeaderID"
-            Name.HeaderText = "PO No."
-            Name.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
-            Name.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
-            Name.FillWeight = 100
-            .Columns.Add(Name)
+            Dim poCol As New DataGridViewLinkColumn
+            poCol.Name = "POHeaderID"
+            poCol.DataPropertyName = "POHeaderID"
+            poCol.HeaderText = "PO No."
+            poCol.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+            poCol.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+            poCol.FillWeight = 100
+            .Columns.Add(poCol)
             column = New RKbaseControlLib.RKbaseTextColumn
             column.Name = "BalQty"
             column.DataPropertyName = "BalQty"
@@ -381,15 +381,15 @@ Partial Public Class frmCustomerService
             .SelectionMode = DataGridViewSelectionMode.FullRowSelect
 
             Dim column As RKbaseControlLib.RKbaseTextColumn
-            Dim Name As New DataGridViewLinkColumn
+            Dim poCol As New DataGridViewLinkColumn
             ' Same column layout as the part PO list, bound to the same field names.
-            Name.Name = "POHeaderID"
-            Name.DataPropertyName = "POHeaderID"
-            Name.HeaderText = "PO No."
-            Name.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
-            Name.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
-            Name.FillWeight = 100
-            .Columns.Add(Name)
+            poCol.Name = "POHeaderID"
+            poCol.DataPropertyName = "POHeaderID"
+            poCol.HeaderText = "PO No."
+            poCol.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+            poCol.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+            poCol.FillWeight = 100
+            .Columns.Add(poCol)
 
             column = New RKbaseControlLib.RKbaseTextColumn
             column.Name = "BalQty"

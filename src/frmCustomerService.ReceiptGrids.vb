@@ -131,15 +131,13 @@ Partial Public Class frmCustomerService
         SupCol.FillWeight = 250
         dgReceivedServices.Columns.Add(SupCol)
 
-        ' The variable is named for a certificate, but the column shows packing notes. The
-        ' certificate column comes later.
-        Dim CertCol As New DataGridViewLinkColumn
-        CertCol.Name = "PackingNotesNo"
-        CertCol.DataPropertyName = "PackingNotesNo"
-        CertCol.HeaderText = "Packing Notes"
-        CertCol.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
-        CertCol.FillWeight = 100
-        dgReceivedServices.Columns.Add(CertCol)
+        Dim packingNotesCol As New DataGridViewLinkColumn
+        packingNotesCol.Name = "PackingNotesNo"
+        packingNotesCol.DataPropertyName = "PackingNotesNo"
+        packingNotesCol.HeaderText = "Packing Notes"
+        packingNotesCol.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+        packingNotesCol.FillWeight = 100
+        dgReceivedServices.Columns.Add(packingNotesCol)
 
         Dim qtyCol As New RKbaseTextColumn
         qtyCol.Name = "Qty"
@@ -287,13 +285,13 @@ Partial Public Class frmCustomerService
         SupCol.FillWeight = 250
         dgReceivedGoods.Columns.Add(SupCol)
 
-        Dim CertCol As New DataGridViewLinkColumn
-        CertCol.Name = "PackingNotesNo"
-        CertCol.DataPropertyName = "PackingNotesNo"
-        CertCol.HeaderText = "Packing Notes"
-        CertCol.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
-        CertCol.FillWeight = 100
-        dgReceivedGoods.Columns.Add(CertCol)
+        Dim packingNotesCol As New DataGridViewLinkColumn
+        packingNotesCol.Name = "PackingNotesNo"
+        packingNotesCol.DataPropertyName = "PackingNotesNo"
+        packingNotesCol.HeaderText = "Packing Notes"
+        packingNotesCol.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+        packingNotesCol.FillWeight = 100
+        dgReceivedGoods.Columns.Add(packingNotesCol)
 
         Dim qtyCol As New RKbaseTextColumn
         qtyCol.Name = "Qty"
